@@ -1,0 +1,48 @@
+Imports System.IO
+Imports System.Xml.Serialization
+Imports Mono.Data.Sqlite
+Imports ShareLibrary.CommonLibrary
+
+''' <summary>
+''' A throw-away database built from db/schema.sql and db/seed.sql, and the program's settings file
+''' (INI\SK0301.xml in the test folder) pointed at it.
+''' </summary>
+Friend Module TestDb
+
+    Friend Function NewDatabase() As String
+        Dim strDir As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim strDB As String = Path.Combine(Path.GetTempPath(), "sk0301-" & Guid.NewGuid().ToString("N") & ".db")
+        Using cnn As New SqliteConnection("Data Source=" & strDB & ";Version=3")
+            cnn.Open()
+            Using cmd As SqliteCommand = cnn.CreateCommand()
+                cmd.CommandText = File.ReadAllText(Path.Combine(strDir, "db", "schema.sql")) &
+                                  File.ReadAllText(Path.Combine(strDir, "db", "seed.sql"))
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+
+        Dim strIni As String = Path.Combine(strDir, "INI", "SK0301.xml")
+        Dim ser As New XmlSerializer(GetType(XmlIni))
+        Dim ini As XmlIni
+        Using sr As New StreamReader(strIni, Text.Encoding.Default)
+            ini = CType(ser.Deserialize(sr), XmlIni)
+        End Using
+        ini.XmlDB = strDB
+        Using sw As New StreamWriter(strIni, False, Text.Encoding.Default)
+            ser.Serialize(sw, ini)
+        End Using
+        Return strDB
+    End Function
+
+    ''' <summary>One value read straight from the test database.</summary>
+    Friend Function Scalar(ByVal strDB As String, ByVal strSQL As String) As Object
+        Using cnn As New SqliteConnection("Data Source=" & strDB & ";Version=3")
+            cnn.Open()
+            Using cmd As SqliteCommand = cnn.CreateCommand()
+                cmd.CommandText = strSQL
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+End Module
