@@ -18,8 +18,4 @@ Partial Public Module modSK0301
         Throw New NotImplementedException()
     End Sub
 
-    Public Function fncShowAllTenpo(ByVal intMode As Integer, ByVal lst対象店舗 As List(Of DistriTenpo)) As Boolean
-        Throw New NotImplementedException()
-    End Function
-
 End Module
