@@ -22,7 +22,7 @@ Partial Public Class frmSK0301
         Dim OldColor As Color
         Dim intSIZE_KUBN As Integer
 
-        Dim xtaSub As MultiRowSheet
+        Dim xtaSub As List(Of MrsSub)
 
         ' The ITEM text looks like "  12 : name", and Val reads its leading number, 12.
         intItem = Val(mrsMEISAI.Item(intMRow, "ITEM").Text)
