@@ -78,8 +78,8 @@ Namespace Global.NnsTextBox
                 If strValue = "" Then Return ""
                 If Not Decimal.TryParse(strValue, Globalization.NumberStyles.AllowLeadingSign, Globalization.CultureInfo.InvariantCulture, dec) Then Return Nothing
                 If dec < 0 And Not Nnsﾏｲﾅｽ Then Return Nothing
-                'ﾏｲﾅｽ可は絶対値で範囲を見る
-                If Math.Abs(dec) < NnsMinValue OrElse Math.Abs(dec) > NnsMaxValue Then Return Nothing
+                'ﾏｲﾅｽ可は絶対値で範囲を見る。0 は未入力 (伝票未作成など) として通す
+                If dec <> 0 AndAlso (Math.Abs(dec) < NnsMinValue OrElse Math.Abs(dec) > NnsMaxValue) Then Return Nothing
                 If NnsFormat = "" Then Return strValue
                 Return Format(dec, NnsFormat)
             End If
