@@ -241,14 +241,14 @@ Namespace GrapeCity.Win.ElTabelle
 
     ''' <summary>Position of a cell: record, template column, template row.</summary>
     Public Class MPosition
-        Friend ReadOnly mMRow As Integer
-        Friend ReadOnly mRow As Integer
+        Friend ReadOnly mRecord As Integer
+        Friend ReadOnly mTplRow As Integer
         Private ReadOnly mColumn As Integer
 
         Public Sub New(ByVal mrow As Integer, ByVal column As Integer, ByVal row As Integer)
-            mMRow = mrow
+            mRecord = mrow
             mColumn = column
-            mRow = row
+            mTplRow = row
         End Sub
 
         Public ReadOnly Property Column() As Integer

@@ -13,7 +13,8 @@ Namespace GrapeCity.Win.ElTabelle
     ''' column, top to bottom within a column, then on to the next record.
     ''' LeaveCell is raised before the active cell changes (Cancel keeps it) and EnterEdit after; both only
     ''' while the focus is in the sheet, and a move made inside one of their handlers raises none. The
-    ''' KeyDown and KeyPress of the text box are raised as the sheet's own.
+    ''' KeyDown and KeyPress of the text box are raised as the sheet's own. MRowInserted is never raised
+    ''' (records are only added by code, and its handlers are empty).
     ''' </summary>
     Public Class MultiRowSheet
         Inherits Control
@@ -31,8 +32,8 @@ Namespace GrapeCity.Win.ElTabelle
         Friend mTpl As New Template("")
         Friend ReadOnly mRecs As New List(Of MRow)
         Private mData As TemplateData
-        Private mRow As Integer = -1        ' active record, -1 for none
-        Private mCell As Integer = -1       ' index of the active cell in its record
+        Private mActRec As Integer = -1      ' active record, -1 for none
+        Private mActCell As Integer = -1     ' index of the active cell in its record
         Private mTop As Integer             ' first record shown
         Private mDepth As Integer           ' > 0 while a LeaveCell or EnterEdit handler runs
         Private mSync As Boolean            ' the sheet itself is writing the text box
@@ -101,7 +102,7 @@ Namespace GrapeCity.Win.ElTabelle
             End Get
             Set(ByVal value As Integer)
                 If value < mRecs.Count Then
-                    If mRow >= value Then Place(-1, -1)
+                    If mActRec >= value Then Place(-1, -1)
                     mRecs.RemoveRange(value, mRecs.Count - value)
                 End If
                 Do While mRecs.Count < value
@@ -160,7 +161,7 @@ Namespace GrapeCity.Win.ElTabelle
             End Get
             Set(ByVal value As EditType)
                 mEditType = value
-                If mRow >= 0 Then mTxt.ReadOnly = Not CanChange(ActiveCell)
+                If mActRec >= 0 Then mTxt.ReadOnly = Not CanChange(ActiveCell)
             End Set
         End Property
 
@@ -174,34 +175,34 @@ Namespace GrapeCity.Win.ElTabelle
 
         Public ReadOnly Property ActiveMRowIndex() As Integer
             Get
-                Return mRow
+                Return mActRec
             End Get
         End Property
 
         Public ReadOnly Property ActiveCell() As MCell
             Get
-                If mRow < 0 Then Return Nothing
-                Return mRecs(mRow).mCells(mCell)
+                If mActRec < 0 Then Return Nothing
+                Return mRecs(mActRec).mCells(mActCell)
             End Get
         End Property
 
         Public Property ActiveCellKey() As String
             Get
-                If mRow < 0 Then Return ""
+                If mActRec < 0 Then Return ""
                 Return ActiveCell.mTpl.mKey
             End Get
             Set(ByVal value As String)
-                If mRow >= 0 Then Seek(mRow, mTpl.mCells.FindIndex(Function(tc) tc.mKey = value), 1)
+                If mActRec >= 0 Then Seek(mActRec, mTpl.mCells.FindIndex(Function(tc) tc.mKey = value), 1)
             End Set
         End Property
 
         Public Property ActivePosition() As MPosition
             Get
-                If mRow < 0 Then Return Nothing
-                Return New MPosition(mRow, ActiveCell.mTpl.mColumn, ActiveCell.mTpl.mRow)
+                If mActRec < 0 Then Return Nothing
+                Return New MPosition(mActRec, ActiveCell.mTpl.mColumn, ActiveCell.mTpl.mRow)
             End Get
             Set(ByVal value As MPosition)
-                Seek(value.mMRow, mTpl.mCells.IndexOf(mTpl.Cells(value.Column, value.mRow)), 1)
+                Seek(value.mRecord, mTpl.mCells.IndexOf(mTpl.Cells(value.Column, value.mTplRow)), 1)
             End Set
         End Property
 
@@ -236,7 +237,7 @@ Namespace GrapeCity.Win.ElTabelle
                     c.mValue = c.Editor.DefaultValue
                 Next
             Next
-            If mRow >= 0 Then CellChanged(ActiveCell)
+            If mActRec >= 0 Then CellChanged(ActiveCell)
             Invalidate()
         End Sub
 
@@ -253,21 +254,21 @@ Namespace GrapeCity.Win.ElTabelle
                 Case MKeyAction.AllContents
                     If mTxt.Visible Then mTxt.SelectAll()
                 Case MKeyAction.NextCell
-                    If mRow >= 0 Then Walk(mRow, lst.IndexOf(mCell), 1, lst)
+                    If mActRec >= 0 Then Walk(mActRec, lst.IndexOf(mActCell), 1, lst)
                 Case MKeyAction.Down
-                    If mRow >= 0 Then Walk(mRow, 0, 1, New List(Of Integer)({mCell}))
+                    If mActRec >= 0 Then Walk(mActRec, 0, 1, New List(Of Integer)({mActCell}))
                 Case MKeyAction.FirstIn, MKeyAction.TopLeftCell
                     Seek(0, -1, 1)
                 Case MKeyAction.CellFirst, MKeyAction.CellFirstColumn
-                    Seek(Math.Max(mRow, 0), -1, 1)
+                    Seek(Math.Max(mActRec, 0), -1, 1)
                 Case MKeyAction.CellTop, MKeyAction.ColumnHeadFirst
-                    Seek(0, mCell, 1)
+                    Seek(0, mActCell, 1)
                 Case MKeyAction.BottomLeftCell
                     Seek(mRecs.Count - 1, -1, 1)
                 Case MKeyAction.Tail
-                    Seek(mRecs.Count - 1, mCell, 1)
+                    Seek(mRecs.Count - 1, mActCell, 1)
                 Case MKeyAction.LastColumn
-                    If lst.Count > 0 Then Seek(Math.Max(mRow, 0), lst(lst.Count - 1), -1)
+                    If lst.Count > 0 Then Seek(Math.Max(mActRec, 0), lst(lst.Count - 1), -1)
             End Select
         End Sub
 
@@ -319,16 +320,20 @@ Namespace GrapeCity.Win.ElTabelle
         ''' <summary>Makes cell idx of record rec the active one: LeaveCell first (False when a handler
         ''' cancels), EnterEdit after.</summary>
         Private Function MoveTo(ByVal rec As Integer, ByVal idx As Integer) As Boolean
-            If rec = mRow AndAlso idx = mCell Then Return True
+            If rec = mActRec AndAlso idx = mActCell Then Return True
             Dim blnEvents As Boolean = mIn AndAlso mDepth = 0
-            If blnEvents AndAlso mRow >= 0 Then
+            If blnEvents AndAlso mActRec >= 0 Then
                 Dim st As MoveStatus = MoveStatus.NextMRow
-                If rec = mRow Then
+                If rec = mActRec Then
                     st = MoveStatus.SameMRow
-                ElseIf rec < mRow Then
+                ElseIf rec < mActRec Then
                     st = If(mTpl.mCells(idx).mColumn = ActiveCell.mTpl.mColumn, MoveStatus.PreviousMRowSameColumn, MoveStatus.PreviousMRowLastCell)
                 End If
-                If Not RaiseLeaveCell(st) OrElse rec >= mRecs.Count Then Return False
+                If Not RaiseLeaveCell(st) OrElse rec >= mRecs.Count Then
+                    ' The cursor stays; its text is highlighted for typing anew.
+                    If HighlightEditText AndAlso mTxt.Visible Then mTxt.SelectAll()
+                    Return False
+                End If
             End If
             Place(rec, idx)
             If blnEvents Then RaiseEnterEdit()
@@ -337,8 +342,8 @@ Namespace GrapeCity.Win.ElTabelle
 
         ''' <summary>Sets the active cell without events.</summary>
         Private Sub Place(ByVal rec As Integer, ByVal idx As Integer)
-            mRow = rec
-            mCell = idx
+            mActRec = rec
+            mActCell = idx
             If rec >= 0 Then
                 If rec < mTop Then mTop = rec
                 If rec >= mTop + Fit() Then mTop = rec - Fit() + 1
@@ -401,13 +406,13 @@ Namespace GrapeCity.Win.ElTabelle
         End Sub
 
         Private Sub PlaceEditor()
-            If mRow < 0 Then Return
-            Dim r As Rectangle = CellRect(mRow, mCell)
+            If mActRec < 0 Then Return
+            Dim r As Rectangle = CellRect(mActRec, mActCell)
             mTxt.Font = Font
-            mTxt.BackColor = Back(mRow, ActiveCell)
+            mTxt.BackColor = Back(mActRec, ActiveCell)
             ' A record scrolled out of view puts the text box out of sight.
-            mTxt.SetBounds(r.X + 3, If(mRow < mTop OrElse mRow >= mTop + Fit(), -100, r.Y + (r.Height - mTxt.PreferredHeight) \ 2 + 1),
-                           Math.Max(r.Width - 6, 1), mTxt.PreferredHeight)
+            mTxt.SetBounds(r.X + 3, If(mActRec < mTop OrElse mActRec >= mTop + Fit(), -100, r.Y + (r.Height - mTxt.PreferredHeight) \ 2 + 1),
+                           Math.Max(r.Width - If(TypeOf ActiveCell.Editor Is ComboBoxEditor, 23, 6), 1), mTxt.PreferredHeight)
         End Sub
 
         ''' <summary>Called by a cell whose value, editor or look changed.</summary>
@@ -422,7 +427,7 @@ Namespace GrapeCity.Win.ElTabelle
         End Sub
 
         Private Sub mTxt_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles mTxt.TextChanged
-            If mSync OrElse mRow < 0 Then Return
+            If mSync OrElse mActRec < 0 Then Return
             ActiveCell.mValue = ActiveCell.Editor.Parse(mTxt.Text)
         End Sub
 
@@ -441,7 +446,7 @@ Namespace GrapeCity.Win.ElTabelle
                 Return
             End If
             Dim ed As ComboBoxEditor = CType(ActiveCell.Editor, ComboBoxEditor)
-            Dim r As Rectangle = CellRect(mRow, mCell)
+            Dim r As Rectangle = CellRect(mActRec, mActCell)
             mLst.Font = Font
             mLst.Items.Clear()
             mLst.Items.AddRange(ed.Items.ToArray)
@@ -476,7 +481,7 @@ Namespace GrapeCity.Win.ElTabelle
         End Function
 
         ''' <summary>Raises KeyDown; unless a handler set Handled, arrows move (Shift+Up/Down on a combo
-        ''' picks the item before/after), F4 or Alt+Down opens a combo's list, Space turns a check box.
+        ''' picks the item before/after), F4 opens a combo's list, Space turns a check box.
         ''' Enter does nothing of itself.</summary>
         Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
             If mLst.Visible AndAlso ListKey(e.KeyCode) OrElse mShortcuts.mKeys.Contains(e.KeyData) Then
@@ -491,17 +496,15 @@ Namespace GrapeCity.Win.ElTabelle
             Dim lst As List(Of Integer) = Order()
             Select Case e.KeyCode
                 Case Keys.Up, Keys.Down
-                    If blnCombo AndAlso e.Alt Then
-                        ToggleList()
-                    ElseIf blnCombo AndAlso e.Shift Then
+                    If blnCombo AndAlso e.Shift Then
                         Dim intI As Integer = CType(c.Editor, ComboBoxEditor).Items.IndexOf(c.Text)
                         Pick(If(intI < 0, 0, intI + intDir))
                     Else
                         lst = lst.FindAll(Function(i) mTpl.mCells(i).mColumn = c.mTpl.mColumn)
-                        Walk(mRow, lst.IndexOf(mCell), intDir, lst)
+                        Walk(mActRec, lst.IndexOf(mActCell), intDir, lst)
                     End If
                 Case Keys.Left, Keys.Right
-                    Walk(mRow, lst.IndexOf(mCell), intDir, lst)
+                    Walk(mActRec, lst.IndexOf(mActCell), intDir, lst)
                 Case Keys.F4
                     If blnCombo Then ToggleList()
                 Case Keys.Space
@@ -512,6 +515,15 @@ Namespace GrapeCity.Win.ElTabelle
             End Select
             e.Handled = True
         End Sub
+
+        ''' <summary>Alt+Down opens a combo's list (Mono raises no KeyDown for it).</summary>
+        Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+            If keyData = (Keys.Alt Or Keys.Down) AndAlso mTxt.Focused AndAlso TypeOf ActiveCell.Editor Is ComboBoxEditor Then
+                ToggleList()
+                Return True
+            End If
+            Return MyBase.ProcessCmdKey(msg, keyData)
+        End Function
 
         ''' <summary>Keys of an open drop-down: Up/Down pick, Enter/Escape/F4 close it.</summary>
         Private Function ListKey(ByVal key As Keys) As Boolean
@@ -530,7 +542,7 @@ Namespace GrapeCity.Win.ElTabelle
             MyBase.OnEnter(e)
             If mIn Then Return
             mIn = True
-            If mRow < 0 Then
+            If mActRec < 0 Then
                 Seek(0, -1, 1)
             Else
                 If mDepth = 0 Then RaiseEnterEdit()
@@ -548,12 +560,13 @@ Namespace GrapeCity.Win.ElTabelle
         Protected Overrides Sub OnLeave(ByVal e As EventArgs)
             mIn = False
             mLst.Visible = False
-            If mRow >= 0 AndAlso mDepth = 0 Then RaiseLeaveCell(MoveStatus.KeyDeactivate)
+            If mActRec >= 0 AndAlso mDepth = 0 Then RaiseLeaveCell(MoveStatus.KeyDeactivate)
             Invalidate()
             MyBase.OnLeave(e)
         End Sub
 
-        ''' <summary>A press on a cell the cursor may enter makes it the active cell.</summary>
+        ''' <summary>A press on a cell the cursor may enter makes it the active cell; on a combo's button
+        ''' it opens the list.</summary>
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
             MyBase.OnMouseDown(e)
             mDown = False
@@ -567,6 +580,7 @@ Namespace GrapeCity.Win.ElTabelle
                 Focus()
                 mDown = True
             End If
+            If mDown AndAlso TypeOf ActiveCell.Editor Is ComboBoxEditor AndAlso e.X >= CellRect(rec, idx).Right - 17 Then ToggleList()
         End Sub
 
         ''' <summary>Click on a cell: a check box turns, CellNotify Clicked (and ButtonClick on a button),
@@ -712,12 +726,17 @@ Namespace GrapeCity.Win.ElTabelle
                 ControlPaint.DrawCheckBox(g, New Rectangle(r.X + (r.Width - 13) \ 2, r.Y + (r.Height - 13) \ 2, 13, 13),
                                           If(CInt(c.Value) <> 0, ButtonState.Checked, ButtonState.Normal) Or If(blnOn, ButtonState.Normal, ButtonState.Inactive))
             Else
-                DrawText(g, c.Text, Rectangle.Inflate(r, -3, 0), If(blnOn, ForeColor, SystemColors.GrayText),
+                Dim rt As Rectangle = Rectangle.Inflate(r, -3, 0)
+                If TypeOf c.Editor Is ComboBoxEditor Then
+                    ControlPaint.DrawComboButton(g, New Rectangle(r.Right - 17, r.Y + 2, 15, r.Height - 4), If(blnOn, ButtonState.Normal, ButtonState.Inactive))
+                    rt.Width -= 17
+                End If
+                DrawText(g, c.Text, rt, If(blnOn, ForeColor, SystemColors.GrayText),
                          If(TypeOf c.Editor Is NumberEditor, TextFormatFlags.Right, TextFormatFlags.Left))
             End If
             g.DrawLine(Pens.Silver, r.Right - 1, r.Y, r.Right - 1, r.Bottom - 1)
             g.DrawLine(Pens.Silver, r.X, r.Bottom - 1, r.Right - 1, r.Bottom - 1)
-            If rec = mRow AndAlso idx = mCell AndAlso mIn Then
+            If rec = mActRec AndAlso idx = mActCell AndAlso mIn Then
                 Using pn As New Pen(SystemColors.Highlight, 2)
                     g.DrawRectangle(pn, r.X + 1, r.Y + 1, r.Width - 2, r.Height - 2)
                 End Using
