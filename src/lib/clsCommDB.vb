@@ -1,4 +1,7 @@
 Imports System.Data.OracleClient
+Imports System.IO
+Imports System.Xml.Serialization
+Imports SK0301.modSK0301
 
 Namespace Global.ShareLibrary.CommonLibrary
 
@@ -26,8 +29,12 @@ Namespace Global.ShareLibrary.CommonLibrary
         Public mcnnMate As New OracleConnection
         Public Xml初期設定 As XmlIni
 
+        ''' <summary>終了処理: 設定 (Xml初期設定) を設定ファイルに書き戻す</summary>
         Public Sub psb共通終了()
-            Throw New NotImplementedException()
+            Dim cXml As New XmlSerializer(GetType(XmlIni))
+            Using sw As New StreamWriter(gstrAPL_PATH & C_FILE_INI, False, Text.Encoding.Default)
+                cXml.Serialize(sw, Xml初期設定)
+            End Using
         End Sub
     End Class
 

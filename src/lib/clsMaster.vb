@@ -1,4 +1,6 @@
 ' マスターの読込 (仕入先・部門・担当者・品番・タグ・在庫)
+Imports System.Data.OracleClient
+Imports SK0301.modSK0301
 
 Namespace Global.clsSIIRE
     ''' <summary>仕入先 (ブランド) マスター</summary>
@@ -16,8 +18,23 @@ Namespace Global.clsSIIRE
 
         Public mudtSIIRE() As Data
 
+        ''' <summary>mudtSIIRE(0) の会社・コードで読む。有れば True</summary>
         Public Function fnc仕入先_get() As Boolean
-            Throw New NotImplementedException()
+            Dim cmd As New OracleCommand("SELECT NM, SOUGAKU, TAXKUBN, TAXCOMP, HAKUBN, HAHOU FROM SIIRE WHERE KAISYA = :KAISYA AND CD = :CD", gobjCommDB.mcnnMate)
+            cmd.Parameters.AddWithValue(":KAISYA", mudtSIIRE(0).mintKAISYA)
+            cmd.Parameters.AddWithValue(":CD", mudtSIIRE(0).mintCD)
+            Using rdr As OracleDataReader = cmd.ExecuteReader()
+                If Not rdr.Read() Then Return False
+                With mudtSIIRE(0)
+                    .mstrNM = rdr("NM").ToString
+                    .mintSOUGAKU = CInt(rdr("SOUGAKU"))
+                    .mintTAXKUBN = CInt(rdr("TAXKUBN"))
+                    .mintTAXCOMP = CInt(rdr("TAXCOMP"))
+                    .mintHAKUBN = CInt(rdr("HAKUBN"))
+                    .mintHAHOU = CInt(rdr("HAHOU"))
+                End With
+            End Using
+            Return True
         End Function
     End Class
 End Namespace
@@ -35,8 +52,20 @@ Namespace Global.clsBUMON
 
         Public mudtBUMON() As Data
 
+        ''' <summary>mudtBUMON(0) の会社・コードで読む。有れば True</summary>
         Public Function fnc部門_get() As Boolean
-            Throw New NotImplementedException()
+            Dim cmd As New OracleCommand("SELECT NM, SIZEKUBN, SIRTAX FROM BUMON WHERE KAISYA = :KAISYA AND CD = :CD", gobjCommDB.mcnnMate)
+            cmd.Parameters.AddWithValue(":KAISYA", mudtBUMON(0).mintKAISYA)
+            cmd.Parameters.AddWithValue(":CD", mudtBUMON(0).mintCD)
+            Using rdr As OracleDataReader = cmd.ExecuteReader()
+                If Not rdr.Read() Then Return False
+                With mudtBUMON(0)
+                    .mstrNM = rdr("NM").ToString
+                    .mintSIZEKUBN = CInt(rdr("SIZEKUBN"))
+                    .mintSIRTAX = CInt(rdr("SIRTAX"))
+                End With
+            End Using
+            Return True
         End Function
     End Class
 End Namespace
@@ -50,8 +79,18 @@ Namespace Global.clsTANTO
         Public mstrTANTO_Name As String
         Public mintLevel As Integer
 
+        ''' <summary>mintKAISYA・mlngCD の担当者を読む。有れば True</summary>
         Public Function fncTANTO_Check() As Boolean
-            Throw New NotImplementedException()
+            Dim cmd As New OracleCommand("SELECT NM, PASSWORD, TLEVEL FROM TANTO WHERE KAISYA = :KAISYA AND CD = :CD", gobjCommDB.mcnnMate)
+            cmd.Parameters.AddWithValue(":KAISYA", mintKAISYA)
+            cmd.Parameters.AddWithValue(":CD", mlngCD)
+            Using rdr As OracleDataReader = cmd.ExecuteReader()
+                If Not rdr.Read() Then Return False
+                mstrTANTO_Name = rdr("NM").ToString
+                mintPassWord = CInt(rdr("PASSWORD"))
+                mintLevel = CInt(rdr("TLEVEL"))
+            End Using
+            Return True
         End Function
     End Class
 End Namespace
@@ -84,12 +123,48 @@ Namespace Global.clsHINBAN
         Public mstrHINBAN_NM As String
         Public mudtHINBAN() As Data
 
+        ''' <summary>mintKAISYA・mintMAKER・mstrHINBAN の品番が有れば True (名称は mstrHINBAN_NM)</summary>
         Public Function Fnc品番_Check() As Boolean
-            Throw New NotImplementedException()
+            Dim cmd As New OracleCommand("SELECT NM FROM HINBAN WHERE KAISYA = :KAISYA AND MAKER = :MAKER AND HINBAN = :HINBAN", gobjCommDB.mcnnMate)
+            cmd.Parameters.AddWithValue(":KAISYA", mintKAISYA)
+            cmd.Parameters.AddWithValue(":MAKER", mintMAKER)
+            cmd.Parameters.AddWithValue(":HINBAN", mstrHINBAN)
+            Using rdr As OracleDataReader = cmd.ExecuteReader()
+                If Not rdr.Read() Then Return False
+                mstrHINBAN_NM = rdr("NM").ToString
+            End Using
+            Return True
         End Function
 
+        ''' <summary>同じキーの品番を mudtHINBAN(0) に読む。有れば True</summary>
         Public Function Fnc品番_Get() As Boolean
-            Throw New NotImplementedException()
+            Dim cmd As New OracleCommand("SELECT * FROM HINBAN WHERE KAISYA = :KAISYA AND MAKER = :MAKER AND HINBAN = :HINBAN", gobjCommDB.mcnnMate)
+            cmd.Parameters.AddWithValue(":KAISYA", mintKAISYA)
+            cmd.Parameters.AddWithValue(":MAKER", mintMAKER)
+            cmd.Parameters.AddWithValue(":HINBAN", mstrHINBAN)
+            ReDim mudtHINBAN(0)
+            Using rdr As OracleDataReader = cmd.ExecuteReader()
+                If Not rdr.Read() Then Return False
+                With mudtHINBAN(0)
+                    .mstrHINBAN_Nm = rdr("NM").ToString
+                    .mintKISETU = CInt(rdr("KISETU"))
+                    .mintITEM = CInt(rdr("ITEM"))
+                    .mintKIKAKCD1 = CInt(rdr("KIKAKCD1"))
+                    .mintKIKAKCD2 = CInt(rdr("KIKAKCD2"))
+                    .mintKIKAKCD3 = CInt(rdr("KIKAKCD3"))
+                    .mintKIKAKCD4 = CInt(rdr("KIKAKCD4"))
+                    .mintKIKAKCD5 = CInt(rdr("KIKAKCD5"))
+                    .mintKIKAKCD6 = CInt(rdr("KIKAKCD6"))
+                    .mintHINKUBN1 = CInt(rdr("HINKUBN1"))
+                    .mintHINKUBN2 = CInt(rdr("HINKUBN2"))
+                    .mintLABELNO = CInt(rdr("LABELNO"))
+                    .mintITAK = CInt(rdr("ITAK"))
+                    .mdecUKIN = CDec(rdr("UKIN"))
+                    .mdecGENKA = CDec(rdr("GENKA"))
+                    .mdecPRES = CDec(rdr("PRES"))
+                End With
+            End Using
+            Return True
         End Function
     End Class
 End Namespace
@@ -111,8 +186,29 @@ Namespace Global.clsTAG
         Public mintHDATE As Integer
         Public mintLABELNO As Integer
 
+        ''' <summary>キーのタグが有れば True (枚数・発行日・ラベルNoを返す)</summary>
         Public Function FncTAG_KOSU_Check() As Boolean
-            Throw New NotImplementedException()
+            Dim cmd As New OracleCommand("SELECT COUNT(*) AS CNT, SUM(KOSU) AS KOSU, MAX(HDATE) AS HDATE, MAX(LABELNO) AS LABELNO FROM TAG" & _
+                                         " WHERE KAISYA = :KAISYA AND S_DATE = :S_DATE AND TENPO = :TENPO AND DENPNO = :DENPNO AND KUBN = :KUBN" & _
+                                         " AND SIIRE = :SIIRE AND DENP = :DENP AND SEQ = :SEQ AND GYO = :GYO AND MGYO = :MGYO", gobjCommDB.mcnnMate)
+            cmd.Parameters.AddWithValue(":KAISYA", mintKAISYA)
+            cmd.Parameters.AddWithValue(":S_DATE", mintS_DATE)
+            cmd.Parameters.AddWithValue(":TENPO", mintTENPO)
+            cmd.Parameters.AddWithValue(":DENPNO", mintDENPNO)
+            cmd.Parameters.AddWithValue(":KUBN", mintKUBN)
+            cmd.Parameters.AddWithValue(":SIIRE", mintSIIRE)
+            cmd.Parameters.AddWithValue(":DENP", mintDENP)
+            cmd.Parameters.AddWithValue(":SEQ", mintSEQ)
+            cmd.Parameters.AddWithValue(":GYO", mintGYO)
+            cmd.Parameters.AddWithValue(":MGYO", mintMGYO)
+            Using rdr As OracleDataReader = cmd.ExecuteReader()
+                rdr.Read()
+                If CInt(rdr("CNT")) = 0 Then Return False
+                mdecKOSU = CDec(rdr("KOSU"))
+                mintHDATE = CInt(rdr("HDATE"))
+                mintLABELNO = CInt(rdr("LABELNO"))
+            End Using
+            Return True
         End Function
     End Class
 End Namespace
@@ -127,8 +223,21 @@ Namespace Global.clsSYOHN
         Public mintSIZENO As Integer
         Public mdecZKOSU As Decimal
 
+        ''' <summary>キーの在庫数を mdecZKOSU に (無ければ 0)。有れば True</summary>
         Public Function Fnc在庫取得_選択() As Boolean
-            Throw New NotImplementedException()
+            Dim cmd As New OracleCommand("SELECT ZKOSU FROM ZAIKO WHERE KAISYA = :KAISYA AND TENPO = :TENPO AND HINBAN = :HINBAN AND COLONO = :COLONO AND SIZENO = :SIZENO", gobjCommDB.mcnnMate)
+            cmd.Parameters.AddWithValue(":KAISYA", mintKaisya)
+            cmd.Parameters.AddWithValue(":TENPO", mintTenpo)
+            cmd.Parameters.AddWithValue(":HINBAN", mstrHINBAN)
+            cmd.Parameters.AddWithValue(":COLONO", mintCOLONO)
+            cmd.Parameters.AddWithValue(":SIZENO", mintSIZENO)
+            Dim objKOSU As Object = cmd.ExecuteScalar()
+            If objKOSU Is Nothing Then
+                mdecZKOSU = 0
+                Return False
+            End If
+            mdecZKOSU = CDec(objKOSU)
+            Return True
         End Function
     End Class
 End Namespace

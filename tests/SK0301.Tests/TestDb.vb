@@ -34,6 +34,26 @@ Friend Module TestDb
         Return strDB
     End Function
 
+    ''' <summary>
+    ''' The program's start (fncStartMain) on the current settings file. The shared connection is
+    ''' closed first, so that the start opens the database the settings name now. Its message box,
+    ''' if any, is closed.
+    ''' </summary>
+    Friend Function StartMain() As Boolean
+        Dim blnStart As Boolean
+        SK0301.modSK0301.gobjCommDB.mcnnMate.Close()
+        ClosingDialogs(Sub() blnStart = SK0301.modSK0301.fncStartMain())
+        Return blnStart
+    End Function
+
+    ''' <summary>A new database and the program started on it (fncStartMain and fncInitDB).</summary>
+    Friend Function StartNewDatabase() As String
+        Dim strDB As String = NewDatabase()
+        Assert.True(StartMain())
+        Assert.Equal("", SK0301.modSK0301.fncInitDB())
+        Return strDB
+    End Function
+
     ''' <summary>One value read straight from the test database.</summary>
     Friend Function Scalar(ByVal strDB As String, ByVal strSQL As String) As Object
         Using cnn As New SqliteConnection("Data Source=" & strDB & ";Version=3")
