@@ -98,7 +98,7 @@ Public Class SlipTests
 
     <Fact>
     Public Sub OrderNumberAloneReadsBothDatesAndCheckTellsThemApart()
-        OpenSlipDatabase()
+        StartNewDatabase()
         Dim obj As HACY = OrderKey(0, 0, 0, 5003)
 
         Assert.True(obj.FncHACYU_DATA_Get(0))
@@ -113,7 +113,7 @@ Public Class SlipTests
 
     <Fact>
     Public Sub FindHinbanGroupsOpenLinesBySlip()
-        OpenSlipDatabase()
+        StartNewDatabase()
         Dim obj As HACY = OrderKey(0, 10, 1001, 0)
 
         Assert.True(obj.FncFindHinban("A-100"))
@@ -124,7 +124,7 @@ Public Class SlipTests
 
     <Fact>
     Public Sub InsertThenReadBack()
-        Dim strDB As String = OpenSlipDatabase()
+        Dim strDB As String = StartNewDatabase()
         Dim objHACY As HACY = OrderKey(20261201, 10, 1001, 5001)
         objHACY.FncHACYU_DATA_Get(0)
 
@@ -174,7 +174,7 @@ Public Class SlipTests
 
     <Fact>
     Public Sub UpdateRemovesOneLineAndAddsOne()
-        Dim strDB As String = OpenSlipDatabase()
+        Dim strDB As String = StartNewDatabase()
         ' slip 9001 (SEQ 1) holds 3 of order 5004 line 1
         Dim obj As SITZ = NewSlip(20261210, 20, 1002, 9001)
         obj.mudtKey.intSEQ = 1
@@ -220,7 +220,7 @@ Public Class SlipTests
 
     <Fact>
     Public Sub DeleteRestoresTheOrderLine()
-        Dim strDB As String = OpenSlipDatabase()
+        Dim strDB As String = StartNewDatabase()
         Dim obj As SITZ = NewSlip(20261210, 20, 1002, 9001)
         obj.mudtKey.intSEQ = 1
         obj.FncSITZ_DATA_Get()
@@ -242,7 +242,7 @@ Public Class SlipTests
 
     <Fact>
     Public Sub FailingInsertLeavesNothingBehind()
-        Dim strDB As String = OpenSlipDatabase()
+        Dim strDB As String = StartNewDatabase()
         Dim objHACY As HACY = OrderKey(20261201, 10, 1001, 5001)
         objHACY.FncHACYU_DATA_Get(0)
 
