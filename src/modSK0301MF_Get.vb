@@ -7,6 +7,8 @@ Public Module modSK0301MF_Get
     Public Function fncGetNM_MyTable(ByVal dtb As DataTable, ByVal objCD As Object) As String
         Dim lngCD As Long = fncCheck_CLng(CStr(objCD))
 
+        '一覧の読込前 (画面表示の初期化) は未登録
+        If dtb Is Nothing Then Return "未登録"
         For Each DR As DataRow In dtb.Rows
             If CLng(DR("CD")) = lngCD Then Return DR("NM").ToString
         Next

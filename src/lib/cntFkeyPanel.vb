@@ -35,6 +35,7 @@ Namespace Global.cntFkeyPanel
         Public Sub New()
             Dim i As Integer
 
+            Me.SuspendLayout()
             mlblMsg.BorderStyle = BorderStyle.Fixed3D
             mlblMsg.TextAlign = ContentAlignment.MiddleLeft
             mlblMsg.BackColor = Color.White
@@ -50,16 +51,17 @@ Namespace Global.cntFkeyPanel
             Next
             Me.Font = New Font("ＭＳ ゴシック", 11.25!, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
             mcntFP_Init()
+            Me.ResumeLayout()
         End Sub
 
         '*====================================================================
-        '*  機能 : 配置（4 個ずつ 3 組）
+        '*  機能 : 配置（4 個ずつ 3 組）。フォームの自動スケールの後にも並べ直す
         '*====================================================================
-        Protected Overrides Sub OnResize(ByVal e As EventArgs)
+        Protected Overrides Sub OnLayout(ByVal e As LayoutEventArgs)
             Dim i As Integer
             Dim intW As Integer = (Me.Width - 8 - 2 * 12 - 9 * 2) \ 12
 
-            MyBase.OnResize(e)
+            MyBase.OnLayout(e)
             mlblMsg.SetBounds(4, 4, Me.Width - 8, 26)
             For i = 1 To 12
                 mbtnKey(i).SetBounds(4 + (i - 1) * (intW + 2) + ((i - 1) \ 4) * 12, 34, intW, Me.Height - 38)
