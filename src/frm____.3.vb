@@ -62,13 +62,13 @@ Public Class frm発注選択
                 objCol(0) = Format(gudtKey2(intROW).intS_DATE, "0000/00/00")
                 objCol(1) = gudtKey2(intROW).intDENP
             End With
-            With gudtMeisai2
+            With DirectCast(gudtMeisai2, IList(Of clsHACY.ClsHACY.Data_M))
                 ' The code is right-aligned to width 4 before the name, e.g. 12 becomes "  12 : "
                 ' plus the name.
                 objCol(2) = .Item(intROW).intBUMON.ToString.PadLeft(4) & " : " & fncGetNM_MyTable(gdtbBUMON, .Item(intROW).intBUMON)
                 objCol(3) = fncGet品番区分名称(.Item(intROW).intHINKUBN1, .Item(intROW).intHINKUBN2)
 
-                subGetKOSU(glstMrsSub2.Item(intROW), intKOSU, curNET)
+                subGetKOSU(glstMrsSub2(intROW), intKOSU, curNET)
                 objCol(4) = intKOSU
                 ' The purchased quantity column is always shown as 0 here.
                 objCol(5) = 0
