@@ -8,5 +8,6 @@ if [ ! -f "$OUT/DB/SK0301.db" ]; then
     mkdir -p "$OUT/DB"
     cat db/schema.sql db/seed.sql | sqlite3 "$OUT/DB/SK0301.db"
 fi
+export FONTCONFIG_FILE="$PWD/fonts.conf"
 cd "$OUT"
 MONO_IOMAP=all exec mono SK0301.exe
