@@ -4,8 +4,8 @@ Imports Mono.Data.Sqlite
 Imports ShareLibrary.CommonLibrary
 
 ''' <summary>
-''' A throw-away database built from db/schema.sql and db/seed.sql, and the program's settings file
-''' (INI\SK0301.xml in the test folder) pointed at it.
+''' A throw-away database built from db/schema.sql and db/seed.sql, and the program's settings files
+''' (INI\ in the test folder) as shipped, with INI\SK0301.xml pointed at the database.
 ''' </summary>
 Friend Module TestDb
 
@@ -21,6 +21,10 @@ Friend Module TestDb
             End Using
         End Using
 
+        ' The settings files as shipped: a test before may have saved or rewritten them.
+        For Each strFile As String In Directory.GetFiles(Path.Combine(strDir, "INI.shipped"))
+            File.Copy(strFile, Path.Combine(strDir, "INI", Path.GetFileName(strFile)), True)
+        Next
         Dim strIni As String = Path.Combine(strDir, "INI", "SK0301.xml")
         Dim ser As New XmlSerializer(GetType(XmlIni))
         Dim ini As XmlIni
