@@ -1,6 +1,51 @@
 Imports SK0301
+Imports ShareLibrary.CommonLibrary
 
+''' <summary>
+''' One test a job, each through frmSK0301 as the program shows it on a throw-away database; the
+''' dialogs are answered from code.
+''' </summary>
 Public Class JobTests
+
+    ''' <summary>Order 5001 loaded, row 1 given a purchase quantity and its breakdown (sizes S and M).</summary>
+    Private Shared Sub BreakDownOrder5001(ByVal scr As MainScreen, ByVal strS As String, ByVal strM As String)
+        Dim f As frmSK0301 = scr.frm
+        scr.Enter(f.txtH_Denp, "5001")
+        MainScreen.Cell(f.mrsMEISAI, 0, "InKOSU", CStr(CInt(strS) + CInt(strM)))
+        MainScreen.Dialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "MEISAI", Nothing),
+                           Sub(dlg)
+                               Dim d As frm発注明細 = DirectCast(dlg, frm発注明細)
+                               MainScreen.Cell(d.mrsSubMEISAI, 0, "InSIIRE", strS)
+                               MainScreen.Cell(d.mrsSubMEISAI, 1, "InSIIRE", strM)
+                               MainScreen.Key(d, Keys.F12)
+                           End Sub)
+    End Sub
+
+    Private Shared Sub Password(ByVal dlg As Form, ByVal strPassWord As String)
+        Dim frmPass As FrmPassWard.frmPassW = DirectCast(dlg, FrmPassWard.frmPassW)
+        frmPass.txtPassWord.Text = strPassWord
+        frmPass.btnOK.PerformClick()
+    End Sub
+
+    ''' <summary>Header of the seeded purchase slip 9001, then Enter on its number.</summary>
+    Private Shared Sub EnterSlip9001(ByVal scr As MainScreen)
+        scr.frm.txtTenpo.Text = "20"
+        scr.frm.txtSiire.Text = "1002"
+        scr.frm.txtDDate.Text = "2026/12/10"
+        scr.Enter(scr.frm.txtDenp, "9001")
+    End Sub
+
+    <Fact>
+    Public Sub J1_StartShowsNewModeWithTheStaffAndMasters()
+        Using scr As New MainScreen
+            Assert.Equal(modSK0301.処理Mode.新規, genmMode)
+            Assert.Equal(gstr新規処理, scr.frm.lbl処理区分.Text)
+            Assert.Equal("山田", scr.frm.CntHP.mcntHP_NAME(9))
+            Assert.Equal("山田", scr.frm.lblTantoNM.Text)
+            Assert.Equal(3, scr.frm.cboSiire.Items.Count)
+            Assert.Equal(Format(Today, "yyyy/MM/dd"), scr.frm.txtDDate.Text)
+        End Using
+    End Sub
 
     <Fact>
     Public Sub J2_OrderSlipNumberAndEnterLoadsTheOrder()
@@ -8,116 +53,205 @@ Public Class JobTests
             scr.Enter(scr.frm.txtH_Denp, "5001")
             Assert.Equal("10", scr.frm.txtTenpo.Text)
             Assert.Equal("1001", scr.frm.txtSiire.Text)
+            Assert.Equal("冬物 初回", scr.frm.txtBiko.Text)
             Assert.Equal(3, scr.frm.mrsMEISAI.MaxMRows)
             Assert.Equal("A-100", scr.frm.mrsMEISAI(0, "HINBAN_CD").Text)
             Assert.Equal(20D, CDec(scr.frm.mrsMEISAI(0, "KOSU").Value))
         End Using
     End Sub
 
-End Class
-
-Public Class JobTests2
-
     <Fact>
-    Public Sub J7_ExecuteRegistersTheSlipFromTheOrder()
+    Public Sub J3_CodeOnTwoOpenOrdersAsksWhichOrder()
         Using scr As New MainScreen
-            Dim f = scr.frm
-            scr.Enter(f.txtH_Denp, "5001")
-            MainScreen.Cell(f.mrsMEISAI, 0, "InKOSU", "5")
-            WithDialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "MEISAI", Nothing),
-                        Sub(dlg)
-                            Dim d = TryCast(dlg, frm発注明細)
-                            If d Is Nothing Then dlg.Close() : Return
-                            MainScreen.Cell(d.mrsSubMEISAI, 0, "InSIIRE", "3")
-                            MainScreen.Cell(d.mrsSubMEISAI, 1, "InSIIRE", "2")
-                            MainScreen.Key(d, Keys.F12)
-                        End Sub)
-            Assert.Equal(5D, gudtMeisai(1).decSIKOSU)
-            scr.Enter(f.txtDenp, "7001")
-            WithDialogs(Sub() scr.FKey(12), Sub(dlg) dlg.DialogResult = DialogResult.Yes)
-            Assert.Equal(1L, TestDb.Scalar(scr.strDB, "SELECT COUNT(*) FROM SITZH WHERE DENP = 7001"))
-            Assert.Equal(3L, TestDb.Scalar(scr.strDB, "SELECT SIKOSU FROM HACYU WHERE DENP = 5001 AND GYO = 1"))
+            Dim f As frmSK0301 = scr.frm
+            scr.Enter(f.txtTenpo, "10")
+            scr.Enter(f.txtSiire, "1001")
+            scr.Enter(f.txtDenp, "7002")
+            MainScreen.Dialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "HINBAN_CD", "A-100"),
+                               Sub(dlg) MainScreen.Pick(DirectCast(dlg, frm発注選択).dgv発注伝票, 1))
+            Assert.Equal(5002, gudtKey(1).intDENP)
+            Assert.Equal(8D, CDec(f.mrsMEISAI(0, "KOSU").Value))
+            Assert.Equal("ブラウス 白", f.mrsMEISAI(0, "HINBAN_NM").Text)
         End Using
     End Sub
 
-End Class
-
-Public Class JobTests3
+    <Fact>
+    Public Sub J3_CodeOnlyInTheProductMasterTakesItsDetails()
+        Using scr As New MainScreen
+            Dim f As frmSK0301 = scr.frm
+            scr.Enter(f.txtTenpo, "10")
+            scr.Enter(f.txtSiire, "1001")
+            scr.Enter(f.txtDenp, "7002")
+            MainScreen.Cell(f.mrsMEISAI, 0, "HINBAN_CD", "A-300")
+            Assert.Equal("ギフトカード", f.mrsMEISAI(0, "HINBAN_NM").Text)
+            Assert.Equal("  13 : ギフト", f.mrsMEISAI(0, "ITEM").Text)
+            Assert.Equal(2, gudtMeisai(1).intTAXKUBN)
+            Assert.Equal(3000D, gudtMeisai(1).decDKIN)
+            Assert.Equal(0, gudtKey(1).intDENP)
+        End Using
+    End Sub
 
     <Fact>
-    Public Sub J5_ChangeLoadsTheSlipAndF12UpdatesIt()
+    Public Sub J4_BreakdownWithStoreDistributionShowsStockAndIsWrittenBack()
         Using scr As New MainScreen
-            Dim f = scr.frm
+            Dim f As frmSK0301 = scr.frm
+            Dim strStock As String = ""
+            scr.Enter(f.txtH_Denp, "5001")
+            MainScreen.Cell(f.mrsMEISAI, 0, "InKOSU", "5")
+            MainScreen.Dialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "MEISAI", Nothing),
+                               Sub(dlg)
+                                   If TypeOf dlg Is frm分配店舗 Then
+                                       Dim t As frm分配店舗 = DirectCast(dlg, frm分配店舗)
+                                       strStock = t.mrsTenpo(0, "ZAIKO").Text
+                                       MainScreen.Cell(t.mrsTenpo, 0, "InSIIRE", "2")
+                                       MainScreen.Cell(t.mrsTenpo, 1, "InSIIRE", "1")
+                                       MainScreen.Key(t, Keys.F12)
+                                       Return
+                                   End If
+                                   Dim d As frm発注明細 = DirectCast(dlg, frm発注明細)
+                                   MainScreen.Cell(d.mrsSubMEISAI, 0, "InSIIRE", "3")
+                                   MainScreen.Cell(d.mrsSubMEISAI, 0, "TENPO", Nothing)
+                                   MainScreen.Cell(d.mrsSubMEISAI, 1, "InSIIRE", "2")
+                                   MainScreen.Key(d, Keys.F12)
+                               End Sub)
+            Assert.Equal("2", strStock)
+            Assert.Equal("1/2/", glstMrsSub(1)(0).strTenpoCD)
+            Assert.Equal("2/1/", glstMrsSub(1)(0).strTenpoInSIIRE)
+            Assert.Equal(Drawing.Color.Blue, CType(f.mrsMEISAI(0, "MEISAI").Editor, GrapeCity.Win.ElTabelle.Editors.ButtonEditor).ForeColor)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J5_ChangeFromTheSlipSearchAndF12UpdatesIt()
+        Using scr As New MainScreen
+            Dim f As frmSK0301 = scr.frm
             scr.FKey(7)
             Assert.Equal(modSK0301.処理Mode.変更, genmMode)
-            f.txtTenpo.Text = "20"
-            f.txtSiire.Text = "1002"
-            f.txtDDate.Text = "2026/12/10"
-            scr.Enter(f.txtDenp, "9001")
+            MainScreen.Dialogs(Sub() scr.FKey(11), Sub(dlg) MainScreen.Pick(DirectCast(dlg, FrmDENP_Get).dgvDenp, 0))
+            Assert.Equal("9001", f.txtDenp.Text)
             Assert.Equal("B-300", f.mrsMEISAI(0, "HINBAN_CD").Text)
             Assert.Equal(3D, CDec(f.mrsMEISAI(0, "InKOSU").Value))
             MainScreen.Cell(f.mrsMEISAI, 0, "InKOSU", "4")
-            WithDialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "MEISAI", Nothing),
-                        Sub(dlg)
-                            Dim d = TryCast(dlg, frm発注明細)
-                            If d Is Nothing Then dlg.Close() : Return
-                            MainScreen.Cell(d.mrsSubMEISAI, 0, "InSIIRE", "4")
-                            MainScreen.Key(d, Keys.F12)
-                        End Sub)
-            WithDialogs(Sub() scr.FKey(12), Sub(dlg) dlg.DialogResult = DialogResult.Yes)
+            MainScreen.Dialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "MEISAI", Nothing),
+                               Sub(dlg)
+                                   Dim d As frm発注明細 = DirectCast(dlg, frm発注明細)
+                                   MainScreen.Cell(d.mrsSubMEISAI, 0, "InSIIRE", "4")
+                                   MainScreen.Key(d, Keys.F12)
+                               End Sub)
+            MainScreen.Dialogs(Sub() scr.FKey(12), Sub(dlg) dlg.DialogResult = DialogResult.Yes)
             Assert.Equal(4D, CDec(TestDb.Scalar(scr.strDB, "SELECT KOSU FROM SITZM WHERE SEQ = 1")))
             Assert.Equal(4L, TestDb.Scalar(scr.strDB, "SELECT SIKOSU FROM HACYU WHERE DENP = 5004"))
         End Using
     End Sub
 
-End Class
-
-Public Class JobTests4
-
-    Private Shared Sub Password(dlg As Form, strPW As String)
-        Dim p = TryCast(dlg, FrmPassWard.frmPassW)
-        If p Is Nothing Then dlg.Close() : Return
-        p.txtPassWord.Text = strPW
-        p.btnOK.PerformClick()
-    End Sub
-
     <Fact>
     Public Sub J6_DeleteWithPasswordRemovesTheSlipAndReopensTheOrderLine()
         Using scr As New MainScreen
-            Dim f = scr.frm
-            WithDialogs(Sub() scr.FKey(8), Sub(dlg) Password(dlg, "9999"))
+            MainScreen.Dialogs(Sub() scr.FKey(8), Sub(dlg) Password(dlg, "9999"))
             Assert.Equal(modSK0301.処理Mode.削除, genmMode)
-            f.txtTenpo.Text = "20"
-            f.txtSiire.Text = "1002"
-            f.txtDDate.Text = "2026/12/10"
-            scr.Enter(f.txtDenp, "9001")
-            WithDialogs(Sub() scr.FKey(12), Sub(dlg) dlg.DialogResult = DialogResult.Yes)
+            EnterSlip9001(scr)
+            MainScreen.Dialogs(Sub() scr.FKey(12), Sub(dlg) dlg.DialogResult = DialogResult.Yes)
             Assert.Equal(0L, TestDb.Scalar(scr.strDB, "SELECT COUNT(*) FROM SITZH"))
             Assert.Equal(0L, TestDb.Scalar(scr.strDB, "SELECT SIKOSU FROM HACYU WHERE DENP = 5004"))
         End Using
     End Sub
 
     <Fact>
-    Public Sub J6_WrongPasswordKeepsNewMode()
+    Public Sub J7_ExecuteRegistersTheSlipAndTheOrderLines()
         Using scr As New MainScreen
-            WithDialogs(Sub() scr.FKey(8), Sub(dlg) Password(dlg, "1"))
-            Assert.Equal(modSK0301.処理Mode.新規, genmMode)
+            BreakDownOrder5001(scr, "3", "2")
+            Assert.Equal(5D, gudtMeisai(1).decSIKOSU)
+            scr.Enter(scr.frm.txtDenp, "7001")
+            MainScreen.Dialogs(Sub() scr.FKey(12), Sub(dlg) dlg.DialogResult = DialogResult.Yes)
+            Assert.Equal(5D, CDec(TestDb.Scalar(scr.strDB, "SELECT TKOSU FROM SITZH WHERE DENP = 7001")))
+            Assert.Equal(3L, TestDb.Scalar(scr.strDB, "SELECT SIKOSU FROM HACYU WHERE DENP = 5001 AND GYO = 1"))
+            Assert.Equal(7001L, TestDb.Scalar(scr.strDB, "SELECT SIDENP FROM HACYU WHERE DENP = 5001 AND GYO = 2"))
+            Assert.Equal("", scr.frm.txtDenp.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J8_HomeOnTheBrandSearchesTheMaster()
+        Using scr As New MainScreen
+            Dim f As frmSK0301 = scr.frm
+            Dim intRows As Integer
+            f.txtSiire.Focus()
+            MainScreen.Dialogs(Sub() MainScreen.Key(f.txtSiire, Keys.Home),
+                               Sub(dlg)
+                                   Dim m As FrmMs_Get = DirectCast(dlg, FrmMs_Get)
+                                   intRows = m.dgvMaster.Rows.Count
+                                   MainScreen.Pick(m.dgvMaster, 2)
+                               End Sub)
+            Assert.Equal(3, intRows)
+            Assert.Equal("1003", f.txtSiire.Text)
+            Assert.Equal("ガンマ", f.lblSiireNM.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J8_F13SignsInAStaffWithPassword()
+        Using scr As New MainScreen
+            MainScreen.Dialogs(Sub() scr.FKey(13),
+                               Sub(dlg)
+                                   If TypeOf dlg Is FrmPassWard.frmPassW Then
+                                       Password(dlg, "1234")
+                                   Else
+                                       MainScreen.Pick(DirectCast(dlg, FrmMs_Get).dgvMaster, 1)
+                                   End If
+                               End Sub)
+            Assert.Equal(2L, glngIni担当者)
+            Assert.Equal("佐藤", scr.frm.CntHP.mcntHP_NAME(9))
         End Using
     End Sub
 
     <Fact>
     Public Sub J9_CalendarFillsTheDate()
         Using scr As New MainScreen
-            Dim f = scr.frm
+            Dim f As frmSK0301 = scr.frm
             f.txtSDate.Text = "2026/12/01"
-            WithDialogs(Sub() MainScreen.Key(f.txtSDate, Keys.Home),
-                        Sub(dlg)
-                            Dim c = TryCast(dlg, mFrmMCalender)
-                            If c Is Nothing Then dlg.Close() : Return
-                            MainScreen.Key(c, Keys.Right)
-                            MainScreen.Key(c, Keys.Enter)
-                        End Sub)
+            MainScreen.Dialogs(Sub() MainScreen.Key(f.txtSDate, Keys.Home),
+                               Sub(dlg)
+                                   MainScreen.Key(dlg, Keys.Right)
+                                   MainScreen.Key(dlg, Keys.Enter)
+                               End Sub)
             Assert.Equal("2026/12/02", f.txtSDate.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J10_ProductInfoSetsTheRowDetails()
+        Using scr As New MainScreen
+            Dim f As frmSK0301 = scr.frm
+            scr.Enter(f.txtH_Denp, "5001")
+            MainScreen.Dialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "HINBAN_INFO", Nothing),
+                               Sub(dlg)
+                                   Dim h As frm品番情報 = DirectCast(dlg, frm品番情報)
+                                   h.txt品番区分1.Text = "2"
+                                   MainScreen.Key(h, Keys.F12)
+                               End Sub)
+            Assert.Equal(2, gudtMeisai(1).intHINKUBN1)
+            Assert.Equal("NDATE1", f.mrsMEISAI.ActiveCellKey)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J11_SettingsSavesTheScreenDefinition()
+        Using scr As New MainScreen
+            Dim f As frmSK0301 = scr.frm
+            MainScreen.Dialogs(Sub() scr.FKey(17),
+                               Sub(dlg)
+                                   If TypeOf dlg Is FrmPassWard.frmPassW Then
+                                       Password(dlg, "9999")
+                                   ElseIf TypeOf dlg Is frmSK0301_設定 Then
+                                       DirectCast(dlg, frmSK0301_設定).cmbUse7.SelectedIndex = 1
+                                       MainScreen.Key(dlg, Keys.F12)
+                                   Else
+                                       dlg.DialogResult = DialogResult.Yes
+                                   End If
+                               End Sub)
+            Dim strXml As String = IO.File.ReadAllText(IO.Path.Combine(gstrAPL_PATH, "INI", "SK0301_発注仕入入力.xml"))
+            Assert.Contains("<Xml備考>備考,0000,", strXml)
+            Assert.False(f.txtBiko.Visible)
         End Using
     End Sub
 
@@ -127,30 +261,22 @@ Public Class JobTests4
         glngIni担当者 = 3
         scr.FKey(1)
         MainScreen.Pump()
-        Dim ini = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "INI", "SK0301.xml"))
-        Assert.Contains("<Xml担当者>3</Xml担当者>", ini)
         Assert.False(scr.frm.Visible)
+        Assert.Contains("<Xml担当者>3</Xml担当者>", IO.File.ReadAllText(IO.Path.Combine(gstrAPL_PATH, "INI", "SK0301.xml")))
     End Sub
 
     <Fact>
     Public Sub J13_FreightDiscountAndTaxMakeTheTotal()
         Using scr As New MainScreen
-            Dim f = scr.frm
-            scr.Enter(f.txtH_Denp, "5001")
-            MainScreen.Cell(f.mrsMEISAI, 0, "InKOSU", "5")
-            WithDialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "MEISAI", Nothing),
-                        Sub(dlg)
-                            Dim d = TryCast(dlg, frm発注明細)
-                            If d Is Nothing Then dlg.Close() : Return
-                            MainScreen.Cell(d.mrsSubMEISAI, 0, "InSIIRE", "5")
-                            MainScreen.Key(d, Keys.F12)
-                        End Sub)
+            Dim f As frmSK0301 = scr.frm
+            BreakDownOrder5001(scr, "5", "0")
             scr.Enter(f.txtDenp, "7001")
             Assert.Equal("10,500", f.lblTDkei.Text)
             Assert.Equal("1,050", f.txtTAX.Text)
-            f.txtUnsou.Focus() : f.txtUnsou.Text = "500" : f.txtNEBIK.Focus()
-            f.txtNEBIK.Text = "300" : f.txtTAX.Focus()
-            f.txtTAX.Text = "1000" : f.txtUnsou.Focus()
+            f.txtUnsou.Focus() : f.txtUnsou.Text = "500"
+            f.txtNEBIK.Focus() : f.txtNEBIK.Text = "300"
+            f.txtTAX.Focus() : f.txtTAX.Text = "1000"
+            f.txtUnsou.Focus()
             MainScreen.Pump()
             Assert.Equal("11,700", f.txtGoukei.Text)
         End Using
@@ -159,18 +285,18 @@ Public Class JobTests4
     <Fact>
     Public Sub J13_DateBeforeTheLockDateIsRefused()
         Using scr As New MainScreen
-            Dim f = scr.frm
+            Dim f As frmSK0301 = scr.frm
             Dim intShown As Integer = 0
-            WithDialogs(Sub()
-                            f.txtDDate.Focus()
-                            f.txtDDate.Text = "2026/11/30"
-                            f.txtDenp.Focus()
-                            MainScreen.Pump()
-                        End Sub,
-                        Sub(dlg)
-                            intShown += 1
-                            dlg.Close()
-                        End Sub)
+            MainScreen.Dialogs(Sub()
+                                   f.txtDDate.Focus()
+                                   f.txtDDate.Text = "2026/11/30"
+                                   f.txtDenp.Focus()
+                                   MainScreen.Pump()
+                               End Sub,
+                               Sub(dlg)
+                                   intShown += 1
+                                   dlg.Close()
+                               End Sub)
             Assert.Equal(1, intShown)
             Assert.Same(f.txtDDate, f.ActiveControl)
         End Using

@@ -56,6 +56,40 @@ Friend Class MainScreen
         Key(txt, Keys.Enter)
     End Sub
 
+    ''' <summary>
+    ''' Runs act; answer gets the modal form on top each time one opens (a dialog opened from a
+    ''' dialog included), once per showing. answer must close it. It runs from the message queue,
+    ''' not inside the timer, so that the timer can answer a dialog that answer itself opens.
+    ''' </summary>
+    Friend Shared Sub Dialogs(ByVal act As Action, ByVal answer As Action(Of Form))
+        Dim lstBusy As New List(Of Form)
+        Using tmr As New Timer With {.Interval = 100}
+            AddHandler tmr.Tick, Sub()
+                                     Dim dlg As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                     If dlg Is Nothing OrElse lstBusy.Contains(dlg) Then Return
+                                     lstBusy.Add(dlg)
+                                     Dim onHide As EventHandler = Nothing
+                                     onHide = Sub()
+                                                  If dlg.Visible Then Return
+                                                  lstBusy.Remove(dlg)
+                                                  RemoveHandler dlg.VisibleChanged, onHide
+                                              End Sub
+                                     AddHandler dlg.VisibleChanged, onHide
+                                     dlg.BeginInvoke(Sub() answer(dlg))
+                                 End Sub
+            tmr.Start()
+            act()
+            tmr.Stop()
+        End Using
+    End Sub
+
+    ''' <summary>Row i of a list made current, then Enter.</summary>
+    Friend Shared Sub Pick(ByVal dgv As DataGridView, ByVal i As Integer)
+        dgv.Focus()
+        dgv.CurrentCell = dgv.Rows(i).Cells(0)
+        Key(dgv, Keys.Enter)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         ClosingDialogs(Sub() frm.Close())
         frm.Dispose()
