@@ -432,6 +432,8 @@ Namespace GrapeCity.Win.ElTabelle
         End Sub
 
         Private Sub mTxt_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles mTxt.KeyDown
+            ' An F key types no character. Mono's SendKeys sends {F4} with the character "s" (its key code) after it.
+            If e.KeyCode >= Keys.F1 AndAlso e.KeyCode <= Keys.F24 Then e.SuppressKeyPress = True
             OnKeyDown(e)
         End Sub
 
