@@ -243,15 +243,15 @@ Public Class JobTests
                                    If TypeOf dlg Is FrmPassWard.frmPassW Then
                                        Password(dlg, "9999")
                                    ElseIf TypeOf dlg Is frmSK0301_設定 Then
-                                       DirectCast(dlg, frmSK0301_設定).cmbUse7.SelectedIndex = 1
+                                       DirectCast(dlg, frmSK0301_設定).txtValue5.Text = "1003"
                                        MainScreen.Key(dlg, Keys.F12)
                                    Else
                                        dlg.DialogResult = DialogResult.Yes
                                    End If
                                End Sub)
             Dim strXml As String = IO.File.ReadAllText(IO.Path.Combine(gstrAPL_PATH, "INI", "SK0301_発注仕入入力.xml"))
-            Assert.Contains("<Xml備考>備考,0000,", strXml)
-            Assert.False(f.txtBiko.Visible)
+            Assert.Contains("ブランド,0001,0001,0002,0001,00000,    1003,", strXml)
+            Assert.Equal("1003", f.txtSiire.Text)
         End Using
     End Sub
 
