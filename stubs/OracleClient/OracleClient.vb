@@ -7,16 +7,8 @@ Imports Mono.Data.Sqlite
 Namespace System.Data.OracleClient
 
     Public NotInheritable Class OracleConnection
-        Implements IDisposable
 
         Friend ReadOnly mcnn As New SqliteConnection
-
-        Public Sub New()
-        End Sub
-
-        Public Sub New(ByVal strConnectionString As String)
-            ConnectionString = strConnectionString
-        End Sub
 
         Public Property ConnectionString As String
 
@@ -43,14 +35,9 @@ Namespace System.Data.OracleClient
         Public Function BeginTransaction() As OracleTransaction
             Return New OracleTransaction(mcnn.BeginTransaction())
         End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            mcnn.Dispose()
-        End Sub
     End Class
 
     Public NotInheritable Class OracleTransaction
-        Implements IDisposable
 
         Friend ReadOnly mtrn As SqliteTransaction
 
@@ -64,10 +51,6 @@ Namespace System.Data.OracleClient
 
         Public Sub Rollback()
             mtrn.Rollback()
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            mtrn.Dispose()
         End Sub
     End Class
 
@@ -114,27 +97,10 @@ Namespace System.Data.OracleClient
         End Sub
 
         ''' <summary>The SQL names a parameter as :NAME; the name may be given with or without the colon.</summary>
-        Public Function AddWithValue(ByVal strName As String, ByVal objValue As Object) As OracleParameter
+        Public Sub AddWithValue(ByVal strName As String, ByVal objValue As Object)
             If Not strName.StartsWith(":") Then strName = ":" & strName
-            Return New OracleParameter(mcmd.mcmd.Parameters.AddWithValue(strName, If(objValue, DBNull.Value)))
-        End Function
-    End Class
-
-    Public NotInheritable Class OracleParameter
-        Private ReadOnly mprm As SqliteParameter
-
-        Friend Sub New(ByVal prm As SqliteParameter)
-            mprm = prm
+            mcmd.mcmd.Parameters.AddWithValue(strName, If(objValue, DBNull.Value))
         End Sub
-
-        Public Property Value As Object
-            Get
-                Return mprm.Value
-            End Get
-            Set(ByVal value As Object)
-                mprm.Value = value
-            End Set
-        End Property
     End Class
 
     Public NotInheritable Class OracleDataReader
@@ -155,10 +121,6 @@ Namespace System.Data.OracleClient
                 Return mrdr(strName)
             End Get
         End Property
-
-        Public Sub Close()
-            mrdr.Close()
-        End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
             mrdr.Dispose()
