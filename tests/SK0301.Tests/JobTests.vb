@@ -8,20 +8,12 @@ Imports ShareLibrary.CommonLibrary
 Public Class JobTests
 
     ''' <summary>Order 5001 loaded, row 1 given a purchase quantity and its breakdown (sizes S and M).</summary>
-    Private Shared Sub BreakDownOrder5001(ByVal scr As MainScreen, ByVal strS As String, ByVal strM As String)
-        Dim f As frmSK0301 = scr.frm
-        scr.Enter(f.txtH_Denp, "5001")
-        MainScreen.Cell(f.mrsMEISAI, 0, "InKOSU", CStr(CInt(strS) + CInt(strM)))
-        MainScreen.Dialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "MEISAI", Nothing),
-                           Sub(dlg)
-                               Dim d As frm発注明細 = DirectCast(dlg, frm発注明細)
-                               MainScreen.Cell(d.mrsSubMEISAI, 0, "InSIIRE", strS)
-                               MainScreen.Cell(d.mrsSubMEISAI, 1, "InSIIRE", strM)
-                               MainScreen.Key(d, Keys.F12)
-                           End Sub)
+    Private Shared Sub BreakDownOrder5001(ByVal scr As MainScreen, ByVal intS As Integer, ByVal intM As Integer)
+        scr.Enter(scr.frm.txtH_Denp, "5001")
+        scr.BreakDown(0, intS, intM)
     End Sub
 
-    Private Shared Sub Password(ByVal dlg As Form, ByVal strPassWord As String)
+    Friend Shared Sub Password(ByVal dlg As Form, ByVal strPassWord As String)
         Dim frmPass As FrmPassWard.frmPassW = DirectCast(dlg, FrmPassWard.frmPassW)
         frmPass.txtPassWord.Text = strPassWord
         frmPass.btnOK.PerformClick()
@@ -159,7 +151,7 @@ Public Class JobTests
     <Fact>
     Public Sub J7_ExecuteRegistersTheSlipAndTheOrderLines()
         Using scr As New MainScreen
-            BreakDownOrder5001(scr, "3", "2")
+            BreakDownOrder5001(scr, 3, 2)
             Assert.Equal(5D, gudtMeisai(1).decSIKOSU)
             scr.Enter(scr.frm.txtDenp, "7001")
             MainScreen.Dialogs(Sub() scr.FKey(12), Sub(dlg) dlg.DialogResult = DialogResult.Yes)
@@ -269,7 +261,7 @@ Public Class JobTests
     Public Sub J13_FreightDiscountAndTaxMakeTheTotal()
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
-            BreakDownOrder5001(scr, "5", "0")
+            BreakDownOrder5001(scr, 5, 0)
             scr.Enter(f.txtDenp, "7001")
             Assert.Equal("10,500", f.lblTDkei.Text)
             Assert.Equal("1,050", f.txtTAX.Text)

@@ -38,6 +38,33 @@ Friend Class MainScreen
         Key(mrs, Keys.Enter)
     End Sub
 
+    ''' <summary>A left click in the middle of cell (mrow, key) of a sheet, the cell made active first.</summary>
+    Friend Shared Sub Click(ByVal mrs As GrapeCity.Win.ElTabelle.MultiRowSheet, ByVal mrow As Integer, ByVal strKey As String)
+        Dim flg As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim t As Type = GetType(GrapeCity.Win.ElTabelle.MultiRowSheet)
+        mrs.Focus()
+        mrs.ActivePosition = New GrapeCity.Win.ElTabelle.MPosition(mrow, 0, 0)
+        mrs.ActiveCellKey = strKey
+        Dim r As Drawing.Rectangle = CType(t.GetMethod("CellRect", flg).Invoke(mrs, New Object() {mrow, t.GetField("mActCell", flg).GetValue(mrs)}), Drawing.Rectangle)
+        GetType(Control).GetMethod("OnMouseDown", flg).Invoke(mrs, New Object() {New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)})
+        GetType(Control).GetMethod("OnClick", flg).Invoke(mrs, New Object() {EventArgs.Empty})
+        Pump()
+    End Sub
+
+    ''' <summary>Grid row mrow given the sum of the quantities as its purchase quantity, then its 明細
+    ''' dialog filled with one quantity a line and closed with F12.</summary>
+    Friend Sub BreakDown(ByVal mrow As Integer, ParamArray intKOSU() As Integer)
+        Cell(frm.mrsMEISAI, mrow, "InKOSU", CStr(intKOSU.Sum()))
+        Dialogs(Sub() Cell(frm.mrsMEISAI, mrow, "MEISAI", Nothing),
+                Sub(dlg)
+                    Dim d As frm発注明細 = DirectCast(dlg, frm発注明細)
+                    For i As Integer = 0 To intKOSU.Length - 1
+                        Cell(d.mrsSubMEISAI, i, "InSIIRE", CStr(intKOSU(i)))
+                    Next
+                    Key(d, Keys.F12)
+                End Sub)
+    End Sub
+
     ''' <summary>A key pressed in ctrl (KeyDown, and for Enter what follows it).</summary>
     Friend Shared Sub Key(ByVal ctrl As Control, ByVal k As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctrl, New Object() {New KeyEventArgs(k)})
