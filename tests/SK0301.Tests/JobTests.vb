@@ -59,7 +59,7 @@ Public Class JobTests
             scr.Enter(f.txtTenpo, "10")
             scr.Enter(f.txtSiire, "1001")
             scr.Enter(f.txtDenp, "7002")
-            MainScreen.Dialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "HINBAN_CD", "A-100"),
+            WithDialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "HINBAN_CD", "A-100"),
                                Sub(dlg) MainScreen.Pick(DirectCast(dlg, frm発注選択).dgv発注伝票, 1))
             Assert.Equal(5002, gudtKey(1).intDENP)
             Assert.Equal(8D, CDec(f.mrsMEISAI(0, "KOSU").Value))
@@ -90,7 +90,7 @@ Public Class JobTests
             Dim strStock As String = ""
             scr.Enter(f.txtH_Denp, "5001")
             MainScreen.Cell(f.mrsMEISAI, 0, "InKOSU", "5")
-            MainScreen.Dialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "MEISAI", Nothing),
+            WithDialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "MEISAI", Nothing),
                                Sub(dlg)
                                    If TypeOf dlg Is frm分配店舗 Then
                                        Dim t As frm分配店舗 = DirectCast(dlg, frm分配店舗)
@@ -119,18 +119,18 @@ Public Class JobTests
             Dim f As frmSK0301 = scr.frm
             scr.FKey(7)
             Assert.Equal(modSK0301.処理Mode.変更, genmMode)
-            MainScreen.Dialogs(Sub() scr.FKey(11), Sub(dlg) MainScreen.Pick(DirectCast(dlg, FrmDENP_Get).dgvDenp, 0))
+            WithDialogs(Sub() scr.FKey(11), Sub(dlg) MainScreen.Pick(DirectCast(dlg, FrmDENP_Get).dgvDenp, 0))
             Assert.Equal("9001", f.txtDenp.Text)
             Assert.Equal("B-300", f.mrsMEISAI(0, "HINBAN_CD").Text)
             Assert.Equal(3D, CDec(f.mrsMEISAI(0, "InKOSU").Value))
             MainScreen.Cell(f.mrsMEISAI, 0, "InKOSU", "4")
-            MainScreen.Dialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "MEISAI", Nothing),
+            WithDialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "MEISAI", Nothing),
                                Sub(dlg)
                                    Dim d As frm発注明細 = DirectCast(dlg, frm発注明細)
                                    MainScreen.Cell(d.mrsSubMEISAI, 0, "InSIIRE", "4")
                                    MainScreen.Key(d, Keys.F12)
                                End Sub)
-            MainScreen.Dialogs(Sub() scr.FKey(12), Sub(dlg) dlg.DialogResult = DialogResult.Yes)
+            WithDialogs(Sub() scr.FKey(12), Sub(dlg) dlg.DialogResult = DialogResult.Yes)
             Assert.Equal(4D, CDec(TestDb.Scalar(scr.strDB, "SELECT KOSU FROM SITZM WHERE SEQ = 1")))
             Assert.Equal(4L, TestDb.Scalar(scr.strDB, "SELECT SIKOSU FROM HACYU WHERE DENP = 5004"))
         End Using
@@ -139,10 +139,10 @@ Public Class JobTests
     <Fact>
     Public Sub J6_DeleteWithPasswordRemovesTheSlipAndReopensTheOrderLine()
         Using scr As New MainScreen
-            MainScreen.Dialogs(Sub() scr.FKey(8), Sub(dlg) Password(dlg, "9999"))
+            WithDialogs(Sub() scr.FKey(8), Sub(dlg) Password(dlg, "9999"))
             Assert.Equal(modSK0301.処理Mode.削除, genmMode)
             EnterSlip9001(scr)
-            MainScreen.Dialogs(Sub() scr.FKey(12), Sub(dlg) dlg.DialogResult = DialogResult.Yes)
+            WithDialogs(Sub() scr.FKey(12), Sub(dlg) dlg.DialogResult = DialogResult.Yes)
             Assert.Equal(0L, TestDb.Scalar(scr.strDB, "SELECT COUNT(*) FROM SITZH"))
             Assert.Equal(0L, TestDb.Scalar(scr.strDB, "SELECT SIKOSU FROM HACYU WHERE DENP = 5004"))
         End Using
@@ -154,7 +154,7 @@ Public Class JobTests
             BreakDownOrder5001(scr, 3, 2)
             Assert.Equal(5D, gudtMeisai(1).decSIKOSU)
             scr.Enter(scr.frm.txtDenp, "7001")
-            MainScreen.Dialogs(Sub() scr.FKey(12), Sub(dlg) dlg.DialogResult = DialogResult.Yes)
+            WithDialogs(Sub() scr.FKey(12), Sub(dlg) dlg.DialogResult = DialogResult.Yes)
             Assert.Equal(5D, CDec(TestDb.Scalar(scr.strDB, "SELECT TKOSU FROM SITZH WHERE DENP = 7001")))
             Assert.Equal(3L, TestDb.Scalar(scr.strDB, "SELECT SIKOSU FROM HACYU WHERE DENP = 5001 AND GYO = 1"))
             Assert.Equal(7001L, TestDb.Scalar(scr.strDB, "SELECT SIDENP FROM HACYU WHERE DENP = 5001 AND GYO = 2"))
@@ -168,7 +168,7 @@ Public Class JobTests
             Dim f As frmSK0301 = scr.frm
             Dim intRows As Integer
             f.txtSiire.Focus()
-            MainScreen.Dialogs(Sub() MainScreen.Key(f.txtSiire, Keys.Home),
+            WithDialogs(Sub() MainScreen.Key(f.txtSiire, Keys.Home),
                                Sub(dlg)
                                    Dim m As FrmMs_Get = DirectCast(dlg, FrmMs_Get)
                                    intRows = m.dgvMaster.Rows.Count
@@ -183,7 +183,7 @@ Public Class JobTests
     <Fact>
     Public Sub J8_F13SignsInAStaffWithPassword()
         Using scr As New MainScreen
-            MainScreen.Dialogs(Sub() scr.FKey(13),
+            WithDialogs(Sub() scr.FKey(13),
                                Sub(dlg)
                                    If TypeOf dlg Is FrmPassWard.frmPassW Then
                                        Password(dlg, "1234")
@@ -201,7 +201,7 @@ Public Class JobTests
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             f.txtSDate.Text = "2026/12/01"
-            MainScreen.Dialogs(Sub() MainScreen.Key(f.txtSDate, Keys.Home),
+            WithDialogs(Sub() MainScreen.Key(f.txtSDate, Keys.Home),
                                Sub(dlg)
                                    MainScreen.Key(dlg, Keys.Right)
                                    MainScreen.Key(dlg, Keys.Enter)
@@ -215,7 +215,7 @@ Public Class JobTests
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             scr.Enter(f.txtH_Denp, "5001")
-            MainScreen.Dialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "HINBAN_INFO", Nothing),
+            WithDialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "HINBAN_INFO", Nothing),
                                Sub(dlg)
                                    Dim h As frm品番情報 = DirectCast(dlg, frm品番情報)
                                    h.txt品番区分1.Text = "2"
@@ -230,7 +230,7 @@ Public Class JobTests
     Public Sub J11_SettingsSavesTheScreenDefinition()
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
-            MainScreen.Dialogs(Sub() scr.FKey(17),
+            WithDialogs(Sub() scr.FKey(17),
                                Sub(dlg)
                                    If TypeOf dlg Is FrmPassWard.frmPassW Then
                                        Password(dlg, "9999")
@@ -279,7 +279,7 @@ Public Class JobTests
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             Dim intShown As Integer = 0
-            MainScreen.Dialogs(Sub()
+            WithDialogs(Sub()
                                    f.txtDDate.Focus()
                                    f.txtDDate.Text = "2026/11/30"
                                    f.txtDenp.Focus()

@@ -55,7 +55,7 @@ Friend Class MainScreen
     ''' dialog filled with one quantity a line and closed with F12.</summary>
     Friend Sub BreakDown(ByVal mrow As Integer, ParamArray intKOSU() As Integer)
         Cell(frm.mrsMEISAI, mrow, "InKOSU", CStr(intKOSU.Sum()))
-        Dialogs(Sub() Cell(frm.mrsMEISAI, mrow, "MEISAI", Nothing),
+        WithDialogs(Sub() Cell(frm.mrsMEISAI, mrow, "MEISAI", Nothing),
                 Sub(dlg)
                     Dim d As frm発注明細 = DirectCast(dlg, frm発注明細)
                     For i As Integer = 0 To intKOSU.Length - 1
@@ -81,33 +81,6 @@ Friend Class MainScreen
         txt.Focus()
         txt.Text = strText
         Key(txt, Keys.Enter)
-    End Sub
-
-    ''' <summary>
-    ''' Runs act; answer gets the modal form on top each time one opens (a dialog opened from a
-    ''' dialog included), once per showing. answer must close it. It runs from the message queue,
-    ''' not inside the timer, so that the timer can answer a dialog that answer itself opens.
-    ''' </summary>
-    Friend Shared Sub Dialogs(ByVal act As Action, ByVal answer As Action(Of Form))
-        Dim lstBusy As New List(Of Form)
-        Using tmr As New Timer With {.Interval = 100}
-            AddHandler tmr.Tick, Sub()
-                                     Dim dlg As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                                     If dlg Is Nothing OrElse lstBusy.Contains(dlg) Then Return
-                                     lstBusy.Add(dlg)
-                                     Dim onHide As EventHandler = Nothing
-                                     onHide = Sub()
-                                                  If dlg.Visible Then Return
-                                                  lstBusy.Remove(dlg)
-                                                  RemoveHandler dlg.VisibleChanged, onHide
-                                              End Sub
-                                     AddHandler dlg.VisibleChanged, onHide
-                                     dlg.BeginInvoke(Sub() answer(dlg))
-                                 End Sub
-            tmr.Start()
-            act()
-            tmr.Stop()
-        End Using
     End Sub
 
     ''' <summary>Row i of a list made current, then Enter.</summary>

@@ -15,7 +15,7 @@ Public Class RuleTests
     ''' <summary>Runs act, answering each message box it shows with r; their texts, each ended by "|".</summary>
     Private Shared Function Shown(ByVal act As Action, Optional ByVal r As DialogResult = DialogResult.OK) As String
         Dim strAll As String = ""
-        MainScreen.Dialogs(act, Sub(dlg)
+        WithDialogs(act, Sub(dlg)
                                     strAll &= Said(dlg) & "|"
                                     dlg.DialogResult = r
                                 End Sub)
@@ -38,7 +38,7 @@ Public Class RuleTests
             scr.Enter(f.txtH_Denp, "5001")
             Dim strSplit As String = glstMrsSub(1)(0).strTenpoInSIIRE
             MainScreen.Cell(f.mrsMEISAI, 0, "InKOSU", "5")
-            MainScreen.Dialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "MEISAI", Nothing),
+            WithDialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "MEISAI", Nothing),
                                Sub(dlg)
                                    If TypeOf dlg Is frm分配店舗 Then
                                        Dim t As frm分配店舗 = DirectCast(dlg, frm分配店舗)
@@ -116,7 +116,7 @@ Public Class RuleTests
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             ' open orders newest first: 5003 of 2026/12/06 (supplier 1003, TAXKUBN 0; 6 ordered, tax class 0)
-            MainScreen.Dialogs(Sub() scr.FKey(11), Sub(dlg) MainScreen.Pick(DirectCast(dlg, ShareLibrary.CommonLibrary.FrmDENP_Get).dgvDenp, 0))
+            WithDialogs(Sub() scr.FKey(11), Sub(dlg) MainScreen.Pick(DirectCast(dlg, ShareLibrary.CommonLibrary.FrmDENP_Get).dgvDenp, 0))
             Assert.Equal("5003", f.txtH_Denp.Text)
             Assert.Equal(6D, CDec(f.mrsMEISAI(0, "KOSU").Value))
             scr.BreakDown(0, 1)
@@ -133,9 +133,9 @@ Public Class RuleTests
             Dim strChange As String = String.Join(",", gstr変更処理, gcolB変更, gcolB変更, gcolF変更, False, GrapeCity.Win.ElTabelle.EditType.Overtype)
             scr.FKey(7)
             Assert.Equal(strChange, look())
-            MainScreen.Dialogs(Sub() scr.FKey(8), Sub(dlg) JobTests.Password(dlg, "1234"))
+            WithDialogs(Sub() scr.FKey(8), Sub(dlg) JobTests.Password(dlg, "1234"))
             Assert.Equal(strChange, look())
-            MainScreen.Dialogs(Sub() scr.FKey(8), Sub(dlg) JobTests.Password(dlg, "9999"))
+            WithDialogs(Sub() scr.FKey(8), Sub(dlg) JobTests.Password(dlg, "9999"))
             Assert.Equal(String.Join(",", gstr削除処理, gcolB削除, gcolB削除, gcolF削除, False, GrapeCity.Win.ElTabelle.EditType.ReadOnly), look())
             scr.FKey(6)
             Assert.Equal(String.Join(",", gstr新規処理, gcolB新規, gcolB新規, gcolF新規, True, GrapeCity.Win.ElTabelle.EditType.Overtype), look())
@@ -159,7 +159,7 @@ Public Class RuleTests
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             NewSlip(scr)
-            MainScreen.Dialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "HINBAN_CD", "A-100"),
+            WithDialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "HINBAN_CD", "A-100"),
                                Sub(dlg) MainScreen.Key(DirectCast(dlg, frm発注選択), Keys.F1))
             Assert.Equal("A-100", gudtMeisai(1).strHINBAN)
             Assert.Equal(0, gudtKey(1).intDENP)
@@ -173,7 +173,7 @@ Public Class RuleTests
             Dim f As frmSK0301 = scr.frm
             scr.Enter(f.txtH_Denp, "5001")
             Dim colBefore As Drawing.Color = CType(f.mrsMEISAI(0, "HINBAN_INFO").Editor, ButtonEditor).ForeColor
-            MainScreen.Dialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "HINBAN_INFO", Nothing),
+            WithDialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "HINBAN_INFO", Nothing),
                                Sub(dlg)
                                    DirectCast(dlg, frm品番情報).txt品番区分1.Text = "2"
                                    MainScreen.Key(dlg, Keys.F1)

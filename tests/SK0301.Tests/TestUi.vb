@@ -2,16 +2,25 @@
 Friend Module TestUi
 
     ''' <summary>
-    ''' Runs act; each modal form it opens (a message box included) is handed to answer, which must
-    ''' close it. The timer stops when act returns.
+    ''' Runs act; answer gets the modal form on top each time one opens (a dialog opened from a
+    ''' dialog included), once per showing. answer must close it. It runs from the message queue,
+    ''' not inside the timer, so that the timer can answer a dialog that answer itself opens.
     ''' </summary>
     Friend Sub WithDialogs(ByVal act As Action, ByVal answer As Action(Of Form))
-        Using tmr As New Timer
-            tmr.Interval = 100
+        Dim lstBusy As New List(Of Form)
+        Using tmr As New Timer With {.Interval = 100}
             AddHandler tmr.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                         If frm.Modal AndAlso frm.Visible Then answer(frm)
-                                     Next
+                                     Dim dlg As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                     If dlg Is Nothing OrElse lstBusy.Contains(dlg) Then Return
+                                     lstBusy.Add(dlg)
+                                     Dim onHide As EventHandler = Nothing
+                                     onHide = Sub()
+                                                  If dlg.Visible Then Return
+                                                  lstBusy.Remove(dlg)
+                                                  RemoveHandler dlg.VisibleChanged, onHide
+                                              End Sub
+                                     AddHandler dlg.VisibleChanged, onHide
+                                     dlg.BeginInvoke(Sub() answer(dlg))
                                  End Sub
             tmr.Start()
             act()
