@@ -316,24 +316,13 @@ Namespace Global.clsSITZ
         '* 戻り値  Boolean :成功 True (失敗はすべて取消)
         '***********************************************************************
         Public Function FncSITZ_Insert_Syori() As Boolean
-            Dim trn As OracleTransaction = Nothing
-
-            Try
-                trn = gobjCommDB.mcnnMate.BeginTransaction()
-
-                Using cmd As OracleCommand = fncCommand("SELECT COALESCE(MAX(SEQ), 0) + 1 FROM SITZH WHERE KAISYA = :KAISYA", trn, _
-                                                        ":KAISYA", mintKaisya)
-                    mudtKey.intSEQ = CInt(cmd.ExecuteScalar())
-                End Using
-
-                Call subWrite伝票(trn)
-
-                trn.Commit()
-                Return True
-            Catch ex As Exception
-                If trn IsNot Nothing Then trn.Rollback()
-                Return False
-            End Try
+            Return fncTransaction(Sub(trn)
+                                      Using cmd As OracleCommand = fncCommand("SELECT COALESCE(MAX(SEQ), 0) + 1 FROM SITZH WHERE KAISYA = :KAISYA", trn, _
+                                                                              ":KAISYA", mintKaisya)
+                                          mudtKey.intSEQ = CInt(cmd.ExecuteScalar())
+                                      End Using
+                                      Call subWrite伝票(trn)
+                                  End Sub)
         End Function
 
         '***********************************************************************
@@ -341,19 +330,7 @@ Namespace Global.clsSITZ
         '* 戻り値  Boolean :成功 True (失敗はすべて取消)
         '***********************************************************************
         Public Function FncSITZ_Update_Syori() As Boolean
-            Dim trn As OracleTransaction = Nothing
-
-            Try
-                trn = gobjCommDB.mcnnMate.BeginTransaction()
-
-                Call subWrite伝票(trn)
-
-                trn.Commit()
-                Return True
-            Catch ex As Exception
-                If trn IsNot Nothing Then trn.Rollback()
-                Return False
-            End Try
+            Return fncTransaction(AddressOf subWrite伝票)
         End Function
 
         '***********************************************************************
@@ -361,25 +338,31 @@ Namespace Global.clsSITZ
         '* 戻り値  Boolean :成功 True (失敗はすべて取消)
         '***********************************************************************
         Public Function FncSITZ_Delete_Syori() As Boolean
+            Return fncTransaction(Sub(trn)
+                                      subExec("DELETE FROM SITZH WHERE KAISYA = :KAISYA AND SEQ = :SEQ", trn, _
+                                              ":KAISYA", mintKaisya, ":SEQ", mudtKey.intSEQ)
+                                      subExec("DELETE FROM SITZM WHERE KAISYA = :KAISYA AND SEQ = :SEQ", trn, _
+                                              ":KAISYA", mintKaisya, ":SEQ", mudtKey.intSEQ)
+                                      subExec("DELETE FROM BUNPAI WHERE KAISYA = :KAISYA AND BFLAG = :BFLAG AND DENP = :DENP", trn, _
+                                              ":KAISYA", mintKaisya, ":BFLAG", 2, ":DENP", mudtKey.intSEQ)
+                                      subExec("DELETE FROM TAG WHERE KAISYA = :KAISYA AND DENPNO = :DENPNO AND SEQ = :SEQ", trn, _
+                                              ":KAISYA", mintKaisya, ":DENPNO", 36, ":SEQ", mudtKey.intSEQ)
+                                      For i As Integer = 1 To mintM_udt_Max
+                                          Call subWrite関連(trn, i, mudtM(i).intGYO)
+                                      Next
+                                  End Sub)
+        End Function
+
+        '***********************************************************************
+        '* subWrite を1つのトランザクションで行う
+        '* 戻り値  Boolean :成功 True (失敗はすべて取消)
+        '***********************************************************************
+        Private Function fncTransaction(ByVal subWrite As Action(Of OracleTransaction)) As Boolean
             Dim trn As OracleTransaction = Nothing
-            Dim i As Integer
 
             Try
                 trn = gobjCommDB.mcnnMate.BeginTransaction()
-
-                subExec("DELETE FROM SITZH WHERE KAISYA = :KAISYA AND SEQ = :SEQ", trn, _
-                        ":KAISYA", mintKaisya, ":SEQ", mudtKey.intSEQ)
-                subExec("DELETE FROM SITZM WHERE KAISYA = :KAISYA AND SEQ = :SEQ", trn, _
-                        ":KAISYA", mintKaisya, ":SEQ", mudtKey.intSEQ)
-                subExec("DELETE FROM BUNPAI WHERE KAISYA = :KAISYA AND BFLAG = :BFLAG AND DENP = :DENP", trn, _
-                        ":KAISYA", mintKaisya, ":BFLAG", 2, ":DENP", mudtKey.intSEQ)
-                subExec("DELETE FROM TAG WHERE KAISYA = :KAISYA AND DENPNO = :DENPNO AND SEQ = :SEQ", trn, _
-                        ":KAISYA", mintKaisya, ":DENPNO", 36, ":SEQ", mudtKey.intSEQ)
-
-                For i = 1 To mintM_udt_Max
-                    Call subWrite関連(trn, i, mudtM(i).intGYO)
-                Next
-
+                subWrite(trn)
                 trn.Commit()
                 Return True
             Catch ex As Exception
