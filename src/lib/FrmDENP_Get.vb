@@ -4,7 +4,7 @@ Namespace Global.ShareLibrary.CommonLibrary
 
     ''' <summary>伝票検索 (33: 発注伝票, 37: 仕入伝票)</summary>
     Public Class FrmDENP_Get
-        Inherits Form
+        Inherits frm一覧検索
         Public mcnnMate As OracleConnection
         Public gintInMode As Integer
         Public gintInDenpNo As Integer
@@ -25,35 +25,10 @@ Namespace Global.ShareLibrary.CommonLibrary
         Public gintOut区分 As Integer
         Public gintOut連番 As Integer
 
-        Friend WithEvents dgvDenp As New DataGridView
-        Friend WithEvents lblF1 As New Label
-        Friend WithEvents btnExit As New Button
-        Friend WithEvents lblMessage As New Label
-
         Sub New()
-            With Me
-                .ClientSize = New Size(640, 378)
-                .Text = "伝票検索"
-                .MaximizeBox = False
-                .MinimizeBox = False
-                .ControlBox = False
-                .StartPosition = FormStartPosition.CenterScreen
-                ' F1・Escape はグリッドにフォーカスがあってもフォームの KeyDown で受ける
-                .KeyPreview = True
-                .FormBorderStyle = Windows.Forms.FormBorderStyle.FixedToolWindow
-                .Font = New Font("MS UI Gothic", 11.25!, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
-            End With
+            MyBase.New("伝票検索", New Size(640, 378), "↑↓キーで選択し Enterキーを押すか　ダブルクリックで選択確定します")
 
-            With dgvDenp
-                .AllowUserToAddRows = False ' 行追加なし
-                .AllowUserToDeleteRows = False
-                .AllowUserToResizeColumns = False ' 列のサイズ変更なし
-                .AllowUserToResizeRows = False ' 行のサイズ変更なし
-                .MultiSelect = False        ' １行のみ選択
-                .ReadOnly = True            ' 編集不可
-                .SelectionMode = DataGridViewSelectionMode.FullRowSelect
-                .RowHeadersVisible = False
-                .DefaultCellStyle.Font = New Font("ＭＳ ゴシック", 11.25!, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
+            With dgv一覧
                 .Columns.Add("S_DATE", "処理日付")
                 .Columns.Add("DDATE", "伝票日付")
                 .Columns.Add("DENP", "伝票番号")
@@ -65,24 +40,7 @@ Namespace Global.ShareLibrary.CommonLibrary
                 .Columns("DENP").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 .Columns("TENPO").Width = 160
                 .Columns("SIIRE").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
-                .SetBounds(4, 4, 632, 308)
             End With
-
-            lblF1.SetBounds(8, 328, 78, 16)
-            lblF1.Text = "F1"
-            lblF1.BorderStyle = BorderStyle.Fixed3D
-            lblF1.BackColor = Color.FromArgb(192, 192, 255)
-            lblF1.Font = New Font("MS UI Gothic", 9.0!, FontStyle.Bold)
-            btnExit.SetBounds(8, 344, 80, 30)
-            btnExit.Text = "戻る"
-            btnExit.TabStop = False
-            btnExit.BackColor = Color.LightCoral
-            btnExit.Font = New Font("MS UI Gothic", 12.0!, FontStyle.Bold)
-            lblMessage.SetBounds(96, 344, 536, 30)
-            lblMessage.Text = "↑↓キーで選択し Enterキーを押すか　ダブルクリックで選択確定します"
-            lblMessage.TextAlign = ContentAlignment.MiddleLeft
-
-            Me.Controls.AddRange(New Control() {dgvDenp, lblF1, btnExit, lblMessage})
         End Sub
 
         ''' <summary>表示のたびに結果を初期化し、伝票の一覧を作る (新しい順)</summary>
@@ -102,15 +60,15 @@ Namespace Global.ShareLibrary.CommonLibrary
             If gintInDenpNo = 33 Then
                 '発注伝票: 未完了の明細がある伝票を1行ずつ
                 Me.Text = "発注伝票検索"
-                dgvDenp.Columns("S_DATE").HeaderText = "発注日"
-                dgvDenp.Columns("DDATE").Visible = False
+                dgv一覧.Columns("S_DATE").HeaderText = "発注日"
+                dgv一覧.Columns("DDATE").Visible = False
                 strSQL = "SELECT DISTINCT H.S_DATE AS S_DATE, H.TENPO AS TENPO, H.KUBN AS KUBN, H.SIIRE AS SIIRE," &
                          " H.DENP AS DENP, H.S_DATE AS DDATE, 0 AS SEQ, J.NM AS TENPO_NM, S.NM AS SIIRE_NM FROM HACYU H"
             Else
                 '仕入伝票
                 Me.Text = "仕入伝票検索"
-                dgvDenp.Columns("S_DATE").HeaderText = "処理日付"
-                dgvDenp.Columns("DDATE").Visible = True
+                dgv一覧.Columns("S_DATE").HeaderText = "処理日付"
+                dgv一覧.Columns("DDATE").Visible = True
                 strSQL = "SELECT H.S_DATE AS S_DATE, H.TENPO AS TENPO, H.KUBN AS KUBN, H.SIIRE AS SIIRE," &
                          " H.DENP AS DENP, H.DDATE AS DDATE, H.SEQ AS SEQ, J.NM AS TENPO_NM, S.NM AS SIIRE_NM FROM SITZH H"
             End If
@@ -131,22 +89,21 @@ Namespace Global.ShareLibrary.CommonLibrary
                 adp.Fill(dtb)
             End Using
 
-            dgvDenp.Rows.Clear()
+            dgv一覧.Rows.Clear()
             For Each dr As DataRow In dtb.Rows
-                Dim intRow As Integer = dgvDenp.Rows.Add(Format(CInt(dr("S_DATE")), "0000/00/00"),
+                Dim intRow As Integer = dgv一覧.Rows.Add(Format(CInt(dr("S_DATE")), "0000/00/00"),
                                                          Format(CInt(dr("DDATE")), "0000/00/00"),
                                                          dr("DENP"),
                                                          dr("TENPO").ToString.PadLeft(4) & " : " & dr("TENPO_NM").ToString,
                                                          dr("SIIRE").ToString.PadLeft(6) & " : " & dr("SIIRE_NM").ToString)
-                dgvDenp.Rows(intRow).Tag = dr
+                dgv一覧.Rows(intRow).Tag = dr
             Next
-            dgvDenp.Focus()
+            dgv一覧.Focus()
         End Sub
 
         ''' <summary>選択した伝票のキーを返して閉じる</summary>
-        Private Sub subSelect()
-            If dgvDenp.CurrentRow Is Nothing Then Exit Sub
-            Dim dr As DataRow = CType(dgvDenp.CurrentRow.Tag, DataRow)
+        Protected Overrides Sub subSelect()
+            Dim dr As DataRow = CType(dgv一覧.CurrentRow.Tag, DataRow)
             gintOut店舗 = CInt(dr("TENPO"))
             gintOut仕入先 = CInt(dr("SIIRE"))
             gintOut伝票番号 = CInt(dr("DENP"))
@@ -155,30 +112,6 @@ Namespace Global.ShareLibrary.CommonLibrary
             gintOut区分 = CInt(dr("KUBN"))
             gintOut連番 = CInt(dr("SEQ"))
             gblnOutFlag = True
-            Me.Close()
-        End Sub
-
-        Private Sub FrmDENP_Get_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-            Select Case e.KeyCode
-                Case Keys.F1, Keys.Escape
-                    gblnOutFlag = False
-                    Me.Close()
-            End Select
-        End Sub
-
-        Private Sub dgvDenp_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvDenp.KeyDown
-            If e.KeyCode = Keys.Enter Then
-                e.Handled = True
-                Call subSelect()
-            End If
-        End Sub
-
-        Private Sub dgvDenp_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgvDenp.CellDoubleClick
-            If e.RowIndex >= 0 Then Call subSelect()
-        End Sub
-
-        Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
-            gblnOutFlag = False
             Me.Close()
         End Sub
 

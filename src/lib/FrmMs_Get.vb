@@ -5,7 +5,7 @@ Namespace Global.ShareLibrary.CommonLibrary
 
     ''' <summary>マスター検索</summary>
     Public Class FrmMs_Get
-        Inherits Form
+        Inherits frm一覧検索
         Public mblnInCond1_Flag As Boolean
         Public mstrInCond1_Name As String
         Public mlngInCond1_From As Long
@@ -24,24 +24,9 @@ Namespace Global.ShareLibrary.CommonLibrary
         Friend WithEvents txtFrom As New TextBox
         Friend WithEvents lblKara As New Label
         Friend WithEvents txtTo As New TextBox
-        Friend WithEvents dgvMaster As New DataGridView
-        Friend WithEvents lblF1 As New Label
-        Friend WithEvents btnExit As New Button
-        Friend WithEvents lblMessage As New Label
 
         Sub New()
-            With Me
-                .ClientSize = New Size(400, 450)
-                .Text = "マスター検索"
-                .MaximizeBox = False
-                .MinimizeBox = False
-                .ControlBox = False
-                .StartPosition = FormStartPosition.CenterScreen
-                ' F1・Escape はグリッドにフォーカスがあってもフォームの KeyDown で受ける
-                .KeyPreview = True
-                .FormBorderStyle = Windows.Forms.FormBorderStyle.FixedToolWindow
-                .Font = New Font("MS UI Gothic", 11.25!, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
-            End With
+            MyBase.New("マスター検索", New Size(400, 450), "Enterキーかダブルクリックで選択します")
 
             '条件1 (コード範囲)
             lblCond1.SetBounds(8, 8, 110, 22)
@@ -51,43 +36,15 @@ Namespace Global.ShareLibrary.CommonLibrary
             lblKara.Text = "～"
             txtTo.SetBounds(240, 8, 90, 22)
 
-            With dgvMaster
-                .AllowUserToAddRows = False ' 行追加なし
-                .AllowUserToDeleteRows = False
-                .AllowUserToResizeColumns = False ' 列のサイズ変更なし
-                .AllowUserToResizeRows = False ' 行のサイズ変更なし
-                .MultiSelect = False        ' １行のみ選択
-                .ReadOnly = True            ' 編集不可
-                .SelectionMode = DataGridViewSelectionMode.FullRowSelect
-                .RowHeadersVisible = False
-                .DefaultCellStyle.Font = New Font("ＭＳ ゴシック", 11.25!, FontStyle.Regular, GraphicsUnit.Point, CType(128, Byte))
+            With dgv一覧
                 .Columns.Add("CD", "コード")
                 .Columns.Add("NM", "名称")
                 .Columns("CD").Width = 90
                 .Columns("CD").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 .Columns("NM").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
-                .SetBounds(4, 4, 392, 370)
-                .Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
             End With
 
-            lblF1.SetBounds(8, 382, 78, 16)
-            lblF1.Text = "F1"
-            lblF1.BorderStyle = BorderStyle.Fixed3D
-            lblF1.BackColor = Color.FromArgb(192, 192, 255)
-            lblF1.Font = New Font("MS UI Gothic", 9.0!, FontStyle.Bold)
-            btnExit.SetBounds(8, 398, 80, 30)
-            btnExit.Text = "戻る"
-            btnExit.TabStop = False
-            btnExit.BackColor = Color.LightCoral
-            btnExit.Font = New Font("MS UI Gothic", 12.0!, FontStyle.Bold)
-            lblMessage.SetBounds(96, 398, 300, 30)
-            lblMessage.Text = "Enterキーかダブルクリックで選択します"
-            lblMessage.TextAlign = ContentAlignment.MiddleLeft
-            For Each ctl As Control In New Control() {lblF1, btnExit, lblMessage}
-                ctl.Anchor = AnchorStyles.Bottom Or AnchorStyles.Left
-            Next
-
-            Me.Controls.AddRange(New Control() {lblCond1, txtFrom, lblKara, txtTo, dgvMaster, lblF1, btnExit, lblMessage})
+            Me.Controls.AddRange(New Control() {lblCond1, txtFrom, lblKara, txtTo})
         End Sub
 
         ''' <summary>表示のたびに結果を初期化し、条件を表示して一覧を作る</summary>
@@ -112,13 +69,13 @@ Namespace Global.ShareLibrary.CommonLibrary
                 lblCond1.Text = mstrInCond1_Name
                 txtFrom.Text = mlngInCond1_From.ToString
                 txtTo.Text = mlngInCond1_To.ToString
-                dgvMaster.SetBounds(4, 36, Me.ClientSize.Width - 8, Me.ClientSize.Height - 116)
+                dgv一覧.SetBounds(4, 36, Me.ClientSize.Width - 8, Me.ClientSize.Height - 116)
             Else
-                dgvMaster.SetBounds(4, 4, Me.ClientSize.Width - 8, Me.ClientSize.Height - 84)
+                dgv一覧.SetBounds(4, 4, Me.ClientSize.Width - 8, Me.ClientSize.Height - 84)
             End If
 
             Call subDisp一覧()
-            dgvMaster.Focus()
+            dgv一覧.Focus()
         End Sub
 
         ''' <summary>マスターの一覧を表示する</summary>
@@ -151,27 +108,18 @@ Namespace Global.ShareLibrary.CommonLibrary
                 adp.Fill(dtb)
             End Using
 
-            dgvMaster.Rows.Clear()
+            dgv一覧.Rows.Clear()
             For Each dr As DataRow In dtb.Rows
-                dgvMaster.Rows.Add(dr("CD"), dr("NM").ToString)
+                dgv一覧.Rows.Add(dr("CD"), dr("NM").ToString)
             Next
         End Sub
 
         ''' <summary>選択した行を返して閉じる</summary>
-        Private Sub subSelect()
-            If dgvMaster.CurrentRow Is Nothing Then Exit Sub
+        Protected Overrides Sub subSelect()
             mblnOutFlag = True
-            mlngOutCD = CLng(dgvMaster.CurrentRow.Cells("CD").Value)
-            mstrOutNM = dgvMaster.CurrentRow.Cells("NM").Value.ToString
+            mlngOutCD = CLng(dgv一覧.CurrentRow.Cells("CD").Value)
+            mstrOutNM = dgv一覧.CurrentRow.Cells("NM").Value.ToString
             Me.Close()
-        End Sub
-
-        Private Sub FrmMs_Get_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-            Select Case e.KeyCode
-                Case Keys.F1, Keys.Escape
-                    mblnOutFlag = False
-                    Me.Close()
-            End Select
         End Sub
 
         '条件を変えて Enter で一覧を作り直す
@@ -181,22 +129,6 @@ Namespace Global.ShareLibrary.CommonLibrary
                 Call subDisp一覧()
                 Me.SelectNextControl(CType(sender, Control), True, True, False, True)
             End If
-        End Sub
-
-        Private Sub dgvMaster_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dgvMaster.KeyDown
-            If e.KeyCode = Keys.Enter Then
-                e.Handled = True
-                Call subSelect()
-            End If
-        End Sub
-
-        Private Sub dgvMaster_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgvMaster.CellDoubleClick
-            If e.RowIndex >= 0 Then Call subSelect()
-        End Sub
-
-        Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
-            mblnOutFlag = False
-            Me.Close()
         End Sub
 
     End Class

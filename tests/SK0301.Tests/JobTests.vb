@@ -119,7 +119,7 @@ Public Class JobTests
             Dim f As frmSK0301 = scr.frm
             scr.FKey(7)
             Assert.Equal(modSK0301.処理Mode.変更, genmMode)
-            WithDialogs(Sub() scr.FKey(11), Sub(dlg) MainScreen.Pick(DirectCast(dlg, FrmDENP_Get).dgvDenp, 0))
+            WithDialogs(Sub() scr.FKey(11), Sub(dlg) MainScreen.Pick(DirectCast(dlg, FrmDENP_Get).dgv一覧, 0))
             Assert.Equal("9001", f.txtDenp.Text)
             Assert.Equal("B-300", f.mrsMEISAI(0, "HINBAN_CD").Text)
             Assert.Equal(3D, CDec(f.mrsMEISAI(0, "InKOSU").Value))
@@ -171,8 +171,8 @@ Public Class JobTests
             WithDialogs(Sub() MainScreen.Key(f.txtSiire, Keys.Home),
                                Sub(dlg)
                                    Dim m As FrmMs_Get = DirectCast(dlg, FrmMs_Get)
-                                   intRows = m.dgvMaster.Rows.Count
-                                   MainScreen.Pick(m.dgvMaster, 2)
+                                   intRows = m.dgv一覧.Rows.Count
+                                   MainScreen.Pick(m.dgv一覧, 2)
                                End Sub)
             Assert.Equal(3, intRows)
             Assert.Equal("1003", f.txtSiire.Text)
@@ -188,7 +188,7 @@ Public Class JobTests
                                    If TypeOf dlg Is FrmPassWard.frmPassW Then
                                        Password(dlg, "1234")
                                    Else
-                                       MainScreen.Pick(DirectCast(dlg, FrmMs_Get).dgvMaster, 1)
+                                       MainScreen.Pick(DirectCast(dlg, FrmMs_Get).dgv一覧, 1)
                                    End If
                                End Sub)
             Assert.Equal(2L, glngIni担当者)

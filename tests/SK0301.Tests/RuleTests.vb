@@ -116,7 +116,7 @@ Public Class RuleTests
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             ' open orders newest first: 5003 of 2026/12/06 (supplier 1003, TAXKUBN 0; 6 ordered, tax class 0)
-            WithDialogs(Sub() scr.FKey(11), Sub(dlg) MainScreen.Pick(DirectCast(dlg, ShareLibrary.CommonLibrary.FrmDENP_Get).dgvDenp, 0))
+            WithDialogs(Sub() scr.FKey(11), Sub(dlg) MainScreen.Pick(DirectCast(dlg, ShareLibrary.CommonLibrary.FrmDENP_Get).dgv一覧, 0))
             Assert.Equal("5003", f.txtH_Denp.Text)
             Assert.Equal(6D, CDec(f.mrsMEISAI(0, "KOSU").Value))
             scr.BreakDown(0, 1)
