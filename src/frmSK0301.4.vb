@@ -795,9 +795,11 @@ Partial Public Class frmSK0301
                         '戻値：なし
                         '-----------------------------------------------------------------------
                         Call subShow_frm発注明細(intMRow)
+                        e.Handled = True
                     Case Else
                         ' Enter in any other cell moves to the next cell explicitly.
                         mrsMEISAI.KeyAction(GrapeCity.Win.ElTabelle.MKeyAction.NextCell)
+                        e.Handled = True
                 End Select
 
         End Select

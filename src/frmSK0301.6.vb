@@ -427,8 +427,8 @@ Partial Public Class frmSK0301
 
         gudtGoukei.decTUKEIN = l_dec外計売上額
 
-        gudtGoukei.decNEBIKI = CDec(txtNEBIK.Text)
-        gudtGoukei.decSORYO = CDec(txtUnsou.Text)
+        gudtGoukei.decNEBIKI = fncCheck_CLng(txtNEBIK.Text)
+        gudtGoukei.decSORYO = fncCheck_CLng(txtUnsou.Text)
         ' The saved tax is taken from the text box, not from l_dec税金額, so a hand-edited tax is
         ' what goes into the record.
         gudtGoukei.decTAXKIN = fncCheck_CLng(txtTAX.Text)

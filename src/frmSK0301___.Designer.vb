@@ -1125,7 +1125,7 @@ Partial Class frmSK0301_設定
         '
         Me.rbn11.AutoSize = True
         Me.rbn11.Font = New System.Drawing.Font("MS UI Gothic", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.rbn11.Location = New System.Drawing.Point(192, 452)
+        Me.rbn11.Location = New System.Drawing.Point(20, 332)
         Me.rbn11.Name = "rbn11"
         Me.rbn11.Size = New System.Drawing.Size(14, 13)
         Me.rbn11.TabIndex = 89
@@ -1142,7 +1142,7 @@ Partial Class frmSK0301_設定
         Me.Controls.Add(Me.cmbInit11)
         Me.Controls.Add(Me.cmbUse11)
         Me.Controls.Add(Me.lbl発注伝番)
-        Me.Controls.Add(Me.rbn11)
+        Me.GroupBox1.Controls.Add(Me.rbn11)
         Me.Controls.Add(Me.Label12)
         Me.Controls.Add(Me.Label19)
         Me.Controls.Add(Me.Label18)

@@ -429,6 +429,7 @@ Public Class frm発注明細
                     End If
                     Me.mrsSubMEISAI.KeyAction(MKeyAction.NextCell)
                 End If
+                e.Handled = True
 
 
             Case Keys.Home
@@ -542,6 +543,7 @@ Public Class frm発注明細
         End If
         Me.mrsSubMEISAI.MRows(intMRow).BackColor = buck起動
 
+        frm分配店舗.Dispose()
         frm分配店舗 = Nothing
 
     End Sub

@@ -219,6 +219,7 @@ Public Class frm分配店舗
                     Else
                         mrsTenpo.KeyAction(GrapeCity.Win.ElTabelle.MKeyAction.Down)
                     End If
+                    e.Handled = True
                 Case Else
 
             End Select

@@ -483,8 +483,8 @@ Namespace GrapeCity.Win.ElTabelle
         End Function
 
         ''' <summary>Raises KeyDown; unless a handler set Handled, arrows move (Shift+Up/Down on a combo
-        ''' picks the item before/after), F4 opens a combo's list, Space turns a check box.
-        ''' Enter does nothing of itself.</summary>
+        ''' picks the item before/after), Enter moves to the next cell, F4 opens a combo's list, Space
+        ''' turns a check box.</summary>
         Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
             If mLst.Visible AndAlso ListKey(e.KeyCode) OrElse mShortcuts.mKeys.Contains(e.KeyData) Then
                 e.Handled = True
@@ -507,6 +507,8 @@ Namespace GrapeCity.Win.ElTabelle
                     End If
                 Case Keys.Left, Keys.Right
                     Walk(mActRec, lst.IndexOf(mActCell), intDir, lst)
+                Case Keys.Enter
+                    KeyAction(MKeyAction.NextCell)
                 Case Keys.F4
                     If blnCombo Then ToggleList()
                 Case Keys.Space

@@ -75,6 +75,7 @@ Public Class JobTests
             scr.Enter(f.txtSiire, "1001")
             scr.Enter(f.txtDenp, "7002")
             MainScreen.Cell(f.mrsMEISAI, 0, "HINBAN_CD", "A-300")
+            Assert.Equal("HINBAN_INFO", f.mrsMEISAI.ActiveCellKey)
             Assert.Equal("ギフトカード", f.mrsMEISAI(0, "HINBAN_NM").Text)
             Assert.Equal("  13 : ギフト", f.mrsMEISAI(0, "ITEM").Text)
             Assert.Equal(2, gudtMeisai(1).intTAXKUBN)
@@ -88,6 +89,7 @@ Public Class JobTests
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             Dim strStock As String = ""
+            Dim strMoves As String = ""
             scr.Enter(f.txtH_Denp, "5001")
             MainScreen.Cell(f.mrsMEISAI, 0, "InKOSU", "5")
             WithDialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "MEISAI", Nothing),
@@ -102,11 +104,14 @@ Public Class JobTests
                                    End If
                                    Dim d As frm発注明細 = DirectCast(dlg, frm発注明細)
                                    MainScreen.Cell(d.mrsSubMEISAI, 0, "InSIIRE", "3")
+                                   strMoves &= d.mrsSubMEISAI.ActiveCellKey & "/"
                                    MainScreen.Cell(d.mrsSubMEISAI, 0, "TENPO", Nothing)
                                    MainScreen.Cell(d.mrsSubMEISAI, 1, "InSIIRE", "2")
                                    MainScreen.Key(d, Keys.F12)
                                End Sub)
             Assert.Equal("2", strStock)
+            ' Enter moves one cell: in 明細 from InSIIRE to TENPO, after 明細 to row 1's InKOSU.
+            Assert.Equal("TENPO/1InKOSU", strMoves & f.mrsMEISAI.ActiveMRowIndex & f.mrsMEISAI.ActiveCellKey)
             Assert.Equal("1/2/", glstMrsSub(1)(0).strTenpoCD)
             Assert.Equal("2/1/", glstMrsSub(1)(0).strTenpoInSIIRE)
             Assert.Equal(Drawing.Color.Blue, CType(f.mrsMEISAI(0, "MEISAI").Editor, GrapeCity.Win.ElTabelle.Editors.ButtonEditor).ForeColor)
@@ -236,6 +241,7 @@ Public Class JobTests
                                        Password(dlg, "9999")
                                    ElseIf TypeOf dlg Is frmSK0301_設定 Then
                                        DirectCast(dlg, frmSK0301_設定).txtValue5.Text = "1003"
+                                       DirectCast(dlg, frmSK0301_設定).rbn11.PerformClick()
                                        MainScreen.Key(dlg, Keys.F12)
                                    Else
                                        dlg.DialogResult = DialogResult.Yes
@@ -243,6 +249,9 @@ Public Class JobTests
                                End Sub)
             Dim strXml As String = IO.File.ReadAllText(IO.Path.Combine(gstrAPL_PATH, "INI", "SK0301_発注仕入入力.xml"))
             Assert.Contains("ブランド,0001,0001,0002,0001,00000,    1003,", strXml)
+            ' The focus moved from 仕入事業部 to 発注伝票番号: one row keeps it.
+            Assert.Contains("仕入事業部,0001,0000,0001,0001,00000,", strXml)
+            Assert.Contains("発注伝票番号,0001,0001,0000,0001,00001,", strXml)
             Assert.Equal("1003", f.txtSiire.Text)
         End Using
     End Sub
