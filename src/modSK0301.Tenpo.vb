@@ -20,6 +20,20 @@ Partial Public Module modSK0301
         Return True
     End Function
 
+    'ファンクションキーの表示 (上端 intY) とその下のボタン
+    Friend Sub subSetFkey(ByVal lbl As Label, ByVal btn As Button, ByVal strKey As String, ByVal strText As String, ByVal intX As Integer, ByVal intY As Integer, ByVal col As Color)
+        lbl.SetBounds(intX, intY, 78, 16)
+        lbl.Text = strKey
+        lbl.BorderStyle = BorderStyle.Fixed3D
+        lbl.BackColor = Color.FromArgb(192, 192, 255)
+        lbl.Font = New Font("MS UI Gothic", 9.0!, FontStyle.Bold)
+        btn.SetBounds(intX, intY + 16, 80, 30)
+        btn.Text = strText
+        btn.TabStop = False
+        btn.BackColor = col
+        btn.Font = New Font("MS UI Gothic", 12.0!, FontStyle.Bold)
+    End Sub
+
 End Module
 
 ''' <summary>全店舗の一覧 (チェックした店舗を分配先にする)</summary>
@@ -53,23 +67,9 @@ Friend Class frm全店舗選択
             Next
         End With
 
-        subSetFkey(lblF1, btnExit, "F1", "戻る", 8, Color.LightCoral)
-        subSetFkey(lblF12, btn実行, "F12", "実行", 212, Color.WhiteSmoke)
+        subSetFkey(lblF1, btnExit, "F1", "戻る", 8, 336, Color.LightCoral)
+        subSetFkey(lblF12, btn実行, "F12", "実行", 212, 336, Color.WhiteSmoke)
         Me.Controls.AddRange(New Control() {clb店舗, lblF1, btnExit, lblF12, btn実行})
-    End Sub
-
-    'ファンクションキーの表示とボタン
-    Private Sub subSetFkey(ByVal lbl As Label, ByVal btn As Button, ByVal strKey As String, ByVal strText As String, ByVal intX As Integer, ByVal col As Color)
-        lbl.SetBounds(intX, 336, 78, 16)
-        lbl.Text = strKey
-        lbl.BorderStyle = BorderStyle.Fixed3D
-        lbl.BackColor = Color.FromArgb(192, 192, 255)
-        lbl.Font = New Font("MS UI Gothic", 9.0!, FontStyle.Bold)
-        btn.SetBounds(intX, 352, 80, 30)
-        btn.Text = strText
-        btn.TabStop = False
-        btn.BackColor = col
-        btn.Font = New Font("MS UI Gothic", 12.0!, FontStyle.Bold)
     End Sub
 
     Private Sub frm全店舗選択_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown

@@ -43,16 +43,7 @@ Namespace Global.ShareLibrary.CommonLibrary
                 .Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
             End With
 
-            lblF1.SetBounds(8, szClient.Height - 50, 78, 16)
-            lblF1.Text = "F1"
-            lblF1.BorderStyle = BorderStyle.Fixed3D
-            lblF1.BackColor = Color.FromArgb(192, 192, 255)
-            lblF1.Font = New Font("MS UI Gothic", 9.0!, FontStyle.Bold)
-            btnExit.SetBounds(8, szClient.Height - 34, 80, 30)
-            btnExit.Text = "戻る"
-            btnExit.TabStop = False
-            btnExit.BackColor = Color.LightCoral
-            btnExit.Font = New Font("MS UI Gothic", 12.0!, FontStyle.Bold)
+            SK0301.modSK0301.subSetFkey(lblF1, btnExit, "F1", "戻る", 8, szClient.Height - 50, Color.LightCoral)
             lblMessage.SetBounds(96, szClient.Height - 34, szClient.Width - 104, 30)
             lblMessage.Text = strMessage
             lblMessage.TextAlign = ContentAlignment.MiddleLeft

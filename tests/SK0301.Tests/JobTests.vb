@@ -56,9 +56,7 @@ Public Class JobTests
     Public Sub J3_CodeOnTwoOpenOrdersAsksWhichOrder()
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
-            scr.Enter(f.txtTenpo, "10")
-            scr.Enter(f.txtSiire, "1001")
-            scr.Enter(f.txtDenp, "7002")
+            RuleTests.NewSlip(scr)
             WithDialogs(Sub() MainScreen.Cell(f.mrsMEISAI, 0, "HINBAN_CD", "A-100"),
                                Sub(dlg) MainScreen.Pick(DirectCast(dlg, frm発注選択).dgv発注伝票, 1))
             Assert.Equal(5002, gudtKey(1).intDENP)
@@ -71,9 +69,7 @@ Public Class JobTests
     Public Sub J3_CodeOnlyInTheProductMasterTakesItsDetails()
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
-            scr.Enter(f.txtTenpo, "10")
-            scr.Enter(f.txtSiire, "1001")
-            scr.Enter(f.txtDenp, "7002")
+            RuleTests.NewSlip(scr)
             MainScreen.Cell(f.mrsMEISAI, 0, "HINBAN_CD", "A-300")
             Assert.Equal("HINBAN_INFO", f.mrsMEISAI.ActiveCellKey)
             Assert.Equal("ギフトカード", f.mrsMEISAI(0, "HINBAN_NM").Text)

@@ -23,7 +23,7 @@ Public Class RuleTests
     End Function
 
     ''' <summary>A new slip typed by hand: store 10, supplier 1001, slip 7002 (the grid gets its blank row).</summary>
-    Private Shared Sub NewSlip(ByVal scr As MainScreen)
+    Friend Shared Sub NewSlip(ByVal scr As MainScreen)
         scr.Enter(scr.frm.txtTenpo, "10")
         scr.Enter(scr.frm.txtSiire, "1001")
         scr.Enter(scr.frm.txtDenp, "7002")
