@@ -9,6 +9,9 @@ Imports ShareLibrary.CommonLibrary
 ''' </summary>
 Friend Module TestDb
 
+    ''' <summary>The database of the test before: deleted when the next one is made.</summary>
+    Private mstrLastDB As String
+
     Friend Function NewDatabase() As String
         Dim strDir As String = AppDomain.CurrentDomain.BaseDirectory
         Dim strDB As String = Path.Combine(Path.GetTempPath(), "sk0301-" & Guid.NewGuid().ToString("N") & ".db")
@@ -35,6 +38,8 @@ Friend Module TestDb
         Using sw As New StreamWriter(strIni, False, Text.Encoding.Default)
             ser.Serialize(sw, ini)
         End Using
+        If mstrLastDB IsNot Nothing Then File.Delete(mstrLastDB)
+        mstrLastDB = strDB
         Return strDB
     End Function
 
