@@ -4,8 +4,7 @@ Public Class CalendarTests
 
     ' Sends one key to the calendar the way the form's KeyPreview would see it.
     Private Shared Sub Press(frm As mFrmMCalender, key As Keys)
-        Dim m = GetType(mFrmMCalender).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        m.Invoke(frm, New Object() {New KeyEventArgs(key)})
+        GetType(mFrmMCalender).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, New Object() {New KeyEventArgs(key)})
     End Sub
 
     <Fact>

@@ -2,7 +2,7 @@ Imports SK0301
 Imports GrapeCity.Win.ElTabelle.Editors
 
 ''' <summary>
-''' The rules, branches and refusals the jobs rest on, each through frmSK0301 and its dialogs on a
+''' The rules, branches and refusals the screen's tasks rest on, each through frmSK0301 and its dialogs on a
 ''' throw-away database.
 ''' </summary>
 Public Class RuleTests
@@ -133,9 +133,9 @@ Public Class RuleTests
             Dim strChange As String = String.Join(",", gstr変更処理, gcolB変更, gcolB変更, gcolF変更, False, GrapeCity.Win.ElTabelle.EditType.Overtype)
             scr.FKey(7)
             Assert.Equal(strChange, look())
-            WithDialogs(Sub() scr.FKey(8), Sub(dlg) JobTests.Password(dlg, "1234"))
+            WithDialogs(Sub() scr.FKey(8), Sub(dlg) Password(dlg, "1234"))
             Assert.Equal(strChange, look())
-            WithDialogs(Sub() scr.FKey(8), Sub(dlg) JobTests.Password(dlg, "9999"))
+            WithDialogs(Sub() scr.FKey(8), Sub(dlg) Password(dlg, "9999"))
             Assert.Equal(String.Join(",", gstr削除処理, gcolB削除, gcolB削除, gcolF削除, False, GrapeCity.Win.ElTabelle.EditType.ReadOnly), look())
             scr.FKey(6)
             Assert.Equal(String.Join(",", gstr新規処理, gcolB新規, gcolB新規, gcolF新規, True, GrapeCity.Win.ElTabelle.EditType.Overtype), look())

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports SK0301
 
-''' <summary>J1 start-up: settings file, database, company values (fncStartMain, fncInitDB).</summary>
+''' <summary>Start-up: settings file, database, company values (fncStartMain, fncInitDB).</summary>
 Public Class StartTests
 
     <Fact>

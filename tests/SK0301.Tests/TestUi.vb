@@ -28,6 +28,13 @@ Friend Module TestUi
         End Using
     End Sub
 
+    ''' <summary>Types a number into the password dialog dlg and presses OK.</summary>
+    Friend Sub Password(ByVal dlg As Form, ByVal strPassWord As String)
+        Dim frmPass As FrmPassWard.frmPassW = DirectCast(dlg, FrmPassWard.frmPassW)
+        frmPass.txtPassWord.Text = strPassWord
+        frmPass.btnOK.PerformClick()
+    End Sub
+
     ''' <summary>Runs act and closes every modal form (message box) it opens.</summary>
     Friend Sub ClosingDialogs(ByVal act As Action)
         WithDialogs(act, Sub(frm) frm.Close())

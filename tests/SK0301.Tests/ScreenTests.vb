@@ -2,21 +2,15 @@ Imports SK0301
 Imports ShareLibrary.CommonLibrary
 
 ''' <summary>
-''' One test a job, each through frmSK0301 as the program shows it on a throw-away database; the
+''' One test for each task of the main screen, each through frmSK0301 as the program shows it on a throw-away database; the
 ''' dialogs are answered from code.
 ''' </summary>
-Public Class JobTests
+Public Class ScreenTests
 
     ''' <summary>Order 5001 loaded, row 1 given a purchase quantity and its breakdown (sizes S and M).</summary>
     Private Shared Sub BreakDownOrder5001(ByVal scr As MainScreen, ByVal intS As Integer, ByVal intM As Integer)
         scr.Enter(scr.frm.txtH_Denp, "5001")
         scr.BreakDown(0, intS, intM)
-    End Sub
-
-    Friend Shared Sub Password(ByVal dlg As Form, ByVal strPassWord As String)
-        Dim frmPass As FrmPassWard.frmPassW = DirectCast(dlg, FrmPassWard.frmPassW)
-        frmPass.txtPassWord.Text = strPassWord
-        frmPass.btnOK.PerformClick()
     End Sub
 
     ''' <summary>Header of the seeded purchase slip 9001, then Enter on its number.</summary>
@@ -28,7 +22,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J1_StartShowsNewModeWithTheStaffAndMasters()
+    Public Sub StartShowsNewModeWithTheStaffAndMasters()
         Using scr As New MainScreen
             Assert.Equal(modSK0301.処理Mode.新規, genmMode)
             Assert.Equal(gstr新規処理, scr.frm.lbl処理区分.Text)
@@ -40,7 +34,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J2_OrderSlipNumberAndEnterLoadsTheOrder()
+    Public Sub OrderSlipNumberAndEnterLoadsTheOrder()
         Using scr As New MainScreen
             scr.Enter(scr.frm.txtH_Denp, "5001")
             Assert.Equal("10", scr.frm.txtTenpo.Text)
@@ -53,7 +47,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J3_CodeOnTwoOpenOrdersAsksWhichOrder()
+    Public Sub CodeOnTwoOpenOrdersAsksWhichOrder()
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             RuleTests.NewSlip(scr)
@@ -66,7 +60,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J3_CodeOnlyInTheProductMasterTakesItsDetails()
+    Public Sub CodeOnlyInTheProductMasterTakesItsDetails()
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             RuleTests.NewSlip(scr)
@@ -81,7 +75,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J4_BreakdownWithStoreDistributionShowsStockAndIsWrittenBack()
+    Public Sub BreakdownWithStoreDistributionShowsStockAndIsWrittenBack()
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             Dim strStock As String = ""
@@ -115,7 +109,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J5_ChangeFromTheSlipSearchAndF12UpdatesIt()
+    Public Sub ChangeFromTheSlipSearchAndF12UpdatesIt()
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             scr.FKey(7)
@@ -138,7 +132,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J6_DeleteWithPasswordRemovesTheSlipAndReopensTheOrderLine()
+    Public Sub DeleteWithPasswordRemovesTheSlipAndReopensTheOrderLine()
         Using scr As New MainScreen
             WithDialogs(Sub() scr.FKey(8), Sub(dlg) Password(dlg, "9999"))
             Assert.Equal(modSK0301.処理Mode.削除, genmMode)
@@ -150,7 +144,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J7_ExecuteRegistersTheSlipAndTheOrderLines()
+    Public Sub ExecuteRegistersTheSlipAndTheOrderLines()
         Using scr As New MainScreen
             BreakDownOrder5001(scr, 3, 2)
             Assert.Equal(5D, gudtMeisai(1).decSIKOSU)
@@ -164,7 +158,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J8_HomeOnTheBrandSearchesTheMaster()
+    Public Sub HomeOnTheBrandSearchesTheMaster()
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             Dim intRows As Integer
@@ -182,7 +176,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J8_F13SignsInAStaffWithPassword()
+    Public Sub F13SignsInAStaffWithPassword()
         Using scr As New MainScreen
             WithDialogs(Sub() scr.FKey(13),
                                Sub(dlg)
@@ -198,7 +192,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J9_CalendarFillsTheDate()
+    Public Sub CalendarFillsTheDate()
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             f.txtSDate.Text = "2026/12/01"
@@ -212,7 +206,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J10_ProductInfoSetsTheRowDetails()
+    Public Sub ProductInfoSetsTheRowDetails()
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             scr.Enter(f.txtH_Denp, "5001")
@@ -228,7 +222,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J11_SettingsSavesTheScreenDefinition()
+    Public Sub SettingsSavesTheScreenDefinition()
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             WithDialogs(Sub() scr.FKey(17),
@@ -253,7 +247,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J12_F1ClosesAndSavesTheStaff()
+    Public Sub F1ClosesAndSavesTheStaff()
         Dim scr As New MainScreen
         glngIni担当者 = 3
         scr.FKey(1)
@@ -263,7 +257,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J13_FreightDiscountAndTaxMakeTheTotal()
+    Public Sub FreightDiscountAndTaxMakeTheTotal()
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             BreakDownOrder5001(scr, 5, 0)
@@ -280,7 +274,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J13_DateBeforeTheLockDateIsRefused()
+    Public Sub DateBeforeTheLockDateIsRefused()
         Using scr As New MainScreen
             Dim f As frmSK0301 = scr.frm
             Dim intShown As Integer = 0
