@@ -701,12 +701,12 @@ Namespace GrapeCity.Win.ElTabelle
                 End If
             Next
             For rec As Integer = mTop To Math.Min(mRecs.Count, mTop + Fit() + 1) - 1
-                Dim rh As New Rectangle(1, 1 + RecH() * (1 + rec - mTop), HW, RecH())
-                g.FillRectangle(SystemBrushes.Control, rh)
-                g.DrawRectangle(SystemPens.ControlDark, rh.X, rh.Y, rh.Width - 1, rh.Height - 1)
-                DrawText(g, mRecs(rec).mHeader.mText, rh, ForeColor, TextFormatFlags.HorizontalCenter)
+                Dim rcHeader As New Rectangle(1, 1 + RecH() * (1 + rec - mTop), HW, RecH())
+                g.FillRectangle(SystemBrushes.Control, rcHeader)
+                g.DrawRectangle(SystemPens.ControlDark, rcHeader.X, rcHeader.Y, rcHeader.Width - 1, rcHeader.Height - 1)
+                DrawText(g, mRecs(rec).mHeader.mText, rcHeader, ForeColor, TextFormatFlags.HorizontalCenter)
                 Using br As New SolidBrush(Back(rec, Nothing))
-                    g.FillRectangle(br, rh.Right, rh.Y, intRight - rh.Right, rh.Height)
+                    g.FillRectangle(br, rcHeader.Right, rcHeader.Y, intRight - rcHeader.Right, rcHeader.Height)
                 End Using
                 For idx As Integer = 0 To mTpl.mCells.Count - 1
                     If ColW(mTpl.mCells(idx).mColumn) > 0 Then DrawCell(g, rec, idx)
