@@ -14,8 +14,6 @@ Partial Public Class frmSK0301
 
         '---<< 変数 定義 >>---
         Dim blnRtn As Boolean
-        Dim strKISYU As String = ""
-        Dim strNM As String = ""
         '-------------------------------------------------------------------------------
         ' 仕入先マスターからの読込
         '-------------------------------------------------------------------------------
@@ -126,7 +124,7 @@ Partial Public Class frmSK0301
 
         ' Items 0 and 1 are left out. Every index from 2 to 12 must exist in both gudt項目Data and
         ' mctrlKey.
-        For i = 2 To 12                                 ' 画面区分、クリア処理区分をルーチンから外します
+        For i = KeyCtrl.区分 To KeyCtrl.発注伝番              ' 画面区分、クリア処理区分をルーチンから外します
             ' キャンセル されたフィールドは初期化しない。
             If 0 < gudt項目Data(i).intInit Or bln初期化 Then
                 ' This flag is raised while fields are filled from code so that fncGetNM skips its
@@ -135,13 +133,13 @@ Partial Public Class frmSK0301
                 mblnChk_Cancel = True
 
                 Select Case i
-                    Case 2
+                    Case KeyCtrl.区分
                         cboKUBUN.SelectedIndex = gudt項目Data(i).strNewSet
-                    Case 3
+                    Case KeyCtrl.委託仕入
                         chkItaku.Checked = gudt項目Data(i).strNewSet
-                    Case 4
+                    Case KeyCtrl.伝票印刷
                         chkPrint.Checked = gudt項目Data(i).strNewSet
-                    Case 5                              ' 処理店舗
+                    Case KeyCtrl.店舗                     ' 処理店舗
                         ' A default department of 99999 leaves both the code and the name blank.
                         If gintIni処理店舗 <> 99999 Then
                             mctrlKey(i).Text = gintIni処理店舗.ToString
@@ -150,14 +148,14 @@ Partial Public Class frmSK0301
                             mctrlKey(i).Text = ""
                             lblTenpoNM.Text = ""
                         End If
-                    Case 6                              ' 仕入先
+                    Case KeyCtrl.仕入先                    ' 仕入先
                         mctrlKey(i).Text = gudt項目Data(i).strNewSet
                         lblSiireNM.Text = ""
                         lblSOUGAKU.Text = ""
-                    Case 7                              ' 担当者
+                    Case KeyCtrl.担当者                    ' 担当者
                         mctrlKey(i).Text = glngIni担当者.ToString
                         lblTantoNM.Text = fncGetNM_MyTable(gdtbTANTO, glngIni担当者)
-                    Case 9, 10                          ' 処理日付, 伝票日付
+                    Case KeyCtrl.処理日付, KeyCtrl.伝票日付     ' 処理日付, 伝票日付
                         ' A blank or zero setting leaves the date empty. Any other value fills
                         ' today's date as yyyy/MM/dd.
                         If Trim(gudt項目Data(i).strNewSet) = "" OrElse 0 = CInt(gudt項目Data(i).strNewSet) Then
@@ -183,7 +181,7 @@ Partial Public Class frmSK0301
         ' Focus moves raise the same validation, so checks are suppressed until the chosen field
         ' has focus.
         mblnChk_Cancel = True
-        For i = 2 To 12
+        For i = KeyCtrl.区分 To KeyCtrl.発注伝番
             ' The first item from 2 to 12 with intFocus > 0 gets focus. If none has it, focus
             ' falls back to the supplier field.
             If 0 < gudt項目Data(i).intFocus Then
@@ -192,7 +190,7 @@ Partial Public Class frmSK0301
                 Exit Sub
             End If
         Next
-        mctrlKey(6).Focus()      'ﾌｫｰｶｽｾｯﾄした項目が無い場合は仕入先へｾｯﾄ
+        mctrlKey(KeyCtrl.仕入先).Focus()      'ﾌｫｰｶｽｾｯﾄした項目が無い場合は仕入先へｾｯﾄ
         mblnChk_Cancel = False
     End Sub
     '=========================================================
@@ -205,21 +203,21 @@ Partial Public Class frmSK0301
         Dim strMSG As String = ""
 
         ' Items 5 to 12 are checked in order, leaving out 8. The first empty field stops the scan.
-        For i = 5 To 12
-            If i <> 8 Then  '伝票NO以外をチェック　
+        For i = KeyCtrl.店舗 To KeyCtrl.発注伝番
+            If i <> KeyCtrl.備考 Then  '伝票NO以外をチェック　
                 If mctrlKey(i).Text = "" Then
                     Select Case i
-                        Case 5
+                        Case KeyCtrl.店舗
                             strMSG = "仕入事業部の入力がありません"
-                        Case 6
+                        Case KeyCtrl.仕入先
                             strMSG = "ブランドの入力がありません"
-                        Case 7
+                        Case KeyCtrl.担当者
                             strMSG = "担当者の入力がありません"
-                        Case 9
+                        Case KeyCtrl.処理日付
                             strMSG = "処理日の入力がありません"
-                        Case 10
+                        Case KeyCtrl.伝票日付
                             strMSG = "伝票日付の入力がありません"
-                        Case 11
+                        Case KeyCtrl.伝票番号
                             strMSG = "伝票番号の入力がありません"
                     End Select
 
@@ -239,18 +237,18 @@ Partial Public Class frmSK0301
         ' first missing one is reported, and i is reset so focus lands on it.
         If "未登録" = fncGetNM_MyTable(gdtb事業部, CInt(txtTenpo.Text)) Then
             strMSG = "仕入事業部の登録がありません"
-            i = 5
+            i = KeyCtrl.店舗
         End If
         If strMSG = "" Then
             If "未登録" = fncGetNM_MyTable(gdtbSIIRE, CInt(txtSiire.Text)) Then
                 strMSG = "ブランドの登録がありません"
-                i = 6
+                i = KeyCtrl.仕入先
             End If
         End If
         If strMSG = "" Then
             If "未登録" = fncGetNM_MyTable(gdtbTANTO, CInt(txtTanto.Text)) Then
                 strMSG = "担当者番号の登録がありません"
-                i = 7
+                i = KeyCtrl.担当者
             End If
         End If
 
@@ -264,7 +262,7 @@ Partial Public Class frmSK0301
             ' Every field has passed here. A slip number of 0 means no slip has been created yet,
             ' so the check fails without any message. A False result can therefore mean either
             ' "error shown" or "no slip yet".
-            If CInt(mctrlKey(11).Text.Trim) = 0 Then  '伝票未作成
+            If CInt(mctrlKey(KeyCtrl.伝票番号).Text.Trim) = 0 Then  '伝票未作成
                 Return False
             Else
                 Return True
@@ -284,23 +282,23 @@ Partial Public Class frmSK0301
         Dim i As Integer
         Dim strMSG As String = ""
 
-        For i = 5 To 12 '担当者CD／処理日付以外
-            If i <> 8 Then  '伝票NO以外をチェック　
+        For i = KeyCtrl.店舗 To KeyCtrl.発注伝番 '担当者CD／処理日付以外
+            If i <> KeyCtrl.備考 Then  '伝票NO以外をチェック　
                 ' fncCheck_CLng treats a blank field and a zero value alike, so a field holding 0
                 ' counts as not entered here.
                 If fncCheck_CLng(mctrlKey(i).Text) = 0 Then
                     Select Case i
-                        Case 5
+                        Case KeyCtrl.店舗
                             strMSG = "仕入事業部の入力がありません"
-                        Case 6
+                        Case KeyCtrl.仕入先
                             strMSG = "ブランドの入力がありません"
                         ' Staff and processing date are not required for this search, so they are
                         ' skipped rather than stopping the scan.
-                        Case 7, 9
+                        Case KeyCtrl.担当者, KeyCtrl.処理日付
                             Continue For
-                        Case 10
+                        Case KeyCtrl.伝票日付
                             strMSG = "伝票日付の入力がありません"
-                        Case 11
+                        Case KeyCtrl.伝票番号
                             strMSG = "伝票番号の入力がありません"
                     End Select
 
@@ -325,7 +323,6 @@ Partial Public Class frmSK0301
     ' ヘディング部項目 Focus
     '========================================================================================
     Private Sub HeddaControl_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBiko.GotFocus, txtSDate.GotFocus, txtDenp.GotFocus, txtTenpo.GotFocus, txtTanto.GotFocus, txtSiire.GotFocus, chkItaku.GotFocus, chkPrint.GotFocus, cboKUBUN.GotFocus, txtDDate.GotFocus, txtH_Denp.GotFocus
-        Dim wWk As Integer
 
         ' This one-shot flag keeps the current guide message for a single focus change instead of
         ' replacing it.
@@ -336,8 +333,7 @@ Partial Public Class frmSK0301
 
         ' Each header control's Tag must hold its item number as an integer. It indexes gudt項目Data
         ' to pick the guide text.
-        wWk = CInt(CType(sender, Control).Tag)
-        CntFP.mcntFPstrMsg = gudt項目Data(wWk).strMemo1
+        CntFP.mcntFPstrMsg = gudt項目Data(CInt(CType(sender, Control).Tag)).strMemo1
         CntFP.cntsubFP_Disp(5)
     End Sub
     '***********************************************************************************
@@ -348,15 +344,13 @@ Partial Public Class frmSK0301
 
     Private Sub txtTenpo_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTenpo.KeyDown
 
-        Dim inti As Integer
         Dim Ret As Long
         If e.KeyCode = Keys.Home Then
             '---------------------------------------------------------
             'LunchPadからマスター検索へ移行
             '---------------------------------------------------------
-            inti = 31
             ' The number passed picks which master the search shows.
-            Ret = fnc検索ByMasterGet(inti, lblTenpoNM)
+            Ret = fnc検索ByMasterGet(31, lblTenpoNM)
 
             ' The search returns -1 when nothing was picked. The name is then rebuilt from
             ' whatever code is already typed.
@@ -371,16 +365,13 @@ Partial Public Class frmSK0301
     End Sub
 
     Private Sub txtTenpo_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTenpoCD.Click, txtTenpo.DoubleClick
-        Dim inti As Integer
         Dim Ret As Long
-
-        inti = 31
 
         If txtTenpo.Enabled = True Then
             '---------------------------------------------------------
             'LunchPadからマスター検索へ移行
             '---------------------------------------------------------
-            Ret = fnc検索ByMasterGet(inti, lblTenpoNM)
+            Ret = fnc検索ByMasterGet(31, lblTenpoNM)
 
             If Ret > -1 Then
                 txtTenpo.Text = Ret.ToString
@@ -401,14 +392,12 @@ Partial Public Class frmSK0301
     '*  機能説明：仕入先マスターの検索を行う。
     '***********************************************************************************
     Private Sub txtSiire_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSiire.KeyDown
-        Dim inti As Integer
         Dim Ret As Long
         If e.KeyCode = Keys.Home Then
             '---------------------------------------------------------
             'LunchPadからマスター検索へ移行
             '---------------------------------------------------------
-            inti = 8
-            Ret = fnc検索ByMasterGet(inti, lblSiireNM)
+            Ret = fnc検索ByMasterGet(8, lblSiireNM)
             If Ret > -1 Then
                 txtSiire.Text = Ret.ToString
             End If
@@ -422,16 +411,13 @@ Partial Public Class frmSK0301
     End Sub
 
     Private Sub txtSiire_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblSiireCD.Click, txtSiire.DoubleClick
-        Dim inti As Integer
         Dim Ret As Long
-
-        inti = 8
 
         If txtSiire.Enabled = True Then
             '---------------------------------------------------------
             'LunchPadからマスター検索へ移行
             '---------------------------------------------------------
-            Ret = fnc検索ByMasterGet(inti, lblSiireNM)
+            Ret = fnc検索ByMasterGet(8, lblSiireNM)
 
             If Ret > -1 Then
                 txtSiire.Text = Ret.ToString
@@ -453,14 +439,12 @@ Partial Public Class frmSK0301
     '***********************************************************************************
 
     Private Sub txtTanto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTanto.KeyDown
-        Dim inti As Integer
         Dim Ret As Long
         If e.KeyCode = Keys.Home Then
             '---------------------------------------------------------
             'LunchPadからマスター検索へ移行
             '---------------------------------------------------------
-            inti = 14
-            Ret = fnc検索ByMasterGet(inti, lblTantoNM)
+            Ret = fnc検索ByMasterGet(14, lblTantoNM)
 
             If Ret > -1 Then
                 txtTanto.Text = Ret.ToString
@@ -473,16 +457,13 @@ Partial Public Class frmSK0301
     End Sub
 
     Private Sub txtTanto_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTantoCD.Click, txtTanto.DoubleClick
-        Dim inti As Integer
         Dim Ret As Long
-
-        inti = 14
 
         If txtTanto.Enabled = True Then
             '---------------------------------------------------------
             'LunchPadからマスター検索へ移行
             '---------------------------------------------------------
-            Ret = fnc検索ByMasterGet(inti, lblTantoNM)
+            Ret = fnc検索ByMasterGet(14, lblTantoNM)
 
             If Ret > -1 Then
                 txtTanto.Text = Ret.ToString

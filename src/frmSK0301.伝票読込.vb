@@ -21,19 +21,19 @@ Partial Public Class frmSK0301
     Private Function fncCheckValue() As Integer
 
         Dim Index As Integer
-        Dim newcolEdit As ButtonEditor
+        Dim objEditor As ButtonEditor
 
         ' The last grid row is not checked.
         For Index = 0 To mrsMEISAI.MaxMRows - 2
 
             'エラーチェック
-            newcolEdit = CType(mrsMEISAI(Index, "HINBAN_INFO").Editor, ButtonEditor)
+            objEditor = CType(mrsMEISAI(Index, "HINBAN_INFO").Editor, ButtonEditor)
             ' A red foreground on either button editor marks a line in error; the first such row
             ' index is returned, or -1 if none.
-            If newcolEdit.ForeColor = Color.Red Then Return Index
+            If objEditor.ForeColor = Color.Red Then Return Index
 
-            newcolEdit = CType(mrsMEISAI(Index, "MEISAI").Editor, ButtonEditor)
-            If newcolEdit.ForeColor = Color.Red Then Return Index
+            objEditor = CType(mrsMEISAI(Index, "MEISAI").Editor, ButtonEditor)
+            If objEditor.ForeColor = Color.Red Then Return Index
         Next
 
         Return -1

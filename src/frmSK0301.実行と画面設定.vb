@@ -57,7 +57,7 @@ Partial Public Class frmSK0301
         End If
 
         '伝票の重複チェック
-        If enmMode = genmMode.新規 Then
+        If enmMode = 処理Mode.新規 Then
             ' The duplicate check runs again at execution as well as on Enter in txtDenp. Only new
             ' slips are checked; change and delete skip it.
             If 0 < fncGetDenpCount(True) Then
@@ -70,11 +70,11 @@ Partial Public Class frmSK0301
         '実行してもいいかの確認
         If gblnIni実行chk Then
             Select Case enmMode
-                Case genmMode.新規
+                Case 処理Mode.新規
                     strDo処理 = "　新規登録処理　"
-                Case genmMode.変更
+                Case 処理Mode.変更
                     strDo処理 = "　変更登録処理　"
-                Case genmMode.削除
+                Case 処理Mode.削除
                     strDo処理 = "　削除処理　"
             End Select
             strMsg = strDo処理 & "を実行してもいよろしいですか？　"
@@ -117,13 +117,13 @@ Partial Public Class frmSK0301
         ' message below.
         Dim Ret As Boolean
         Select Case enmMode
-            Case genmMode.新規
+            Case 処理Mode.新規
                 Ret = gobjSITZ.FncSITZ_Insert_Syori()  '新規登録
                 strMsg = "伝票番号 :   " & txtDenp.Text & " を新規登録しました。"
-            Case genmMode.変更
+            Case 処理Mode.変更
                 Ret = gobjSITZ.FncSITZ_Update_Syori()  '更新登録
                 strMsg = "伝票番号 :   " & txtDenp.Text & " を変更登録しました。"
-            Case genmMode.削除
+            Case 処理Mode.削除
                 Ret = gobjSITZ.FncSITZ_Delete_Syori()  '削除登録
                 strMsg = "伝票番号 :   " & txtDenp.Text & " を削除しました。"
         End Select
@@ -184,14 +184,14 @@ Partial Public Class frmSK0301
         Dim strOutData As String
 
         strOutData = udt項目Data.strName
-        strOutData = strOutData & "," & CStr(Format(udt項目Data.intLevel, "0000"))
-        strOutData = strOutData & "," & CStr(Format(udt項目Data.intInit, "0000"))
-        strOutData = strOutData & "," & CStr(Format(udt項目Data.intIndex, "0000"))
-        strOutData = strOutData & "," & CStr(Format(udt項目Data.intTabStop, "0000"))
-        strOutData = strOutData & "," & CStr(Format(udt項目Data.intFocus, "00000"))
+        strOutData = strOutData & "," & Format(udt項目Data.intLevel, "0000")
+        strOutData = strOutData & "," & Format(udt項目Data.intInit, "0000")
+        strOutData = strOutData & "," & Format(udt項目Data.intIndex, "0000")
+        strOutData = strOutData & "," & Format(udt項目Data.intTabStop, "0000")
+        strOutData = strOutData & "," & Format(udt項目Data.intFocus, "00000")
         strOutData = strOutData & "," & udt項目Data.strNewSet.PadLeft(8)
-        strOutData = strOutData & "," & CStr(udt項目Data.strMemo1)
-        strOutData = strOutData & "," & CStr(udt項目Data.strMemo2)
+        strOutData = strOutData & "," & udt項目Data.strMemo1
+        strOutData = strOutData & "," & udt項目Data.strMemo2
         Return strOutData
     End Function
 
@@ -238,17 +238,17 @@ Partial Public Class frmSK0301
             .txtDenp.Tag = KeyCtrl.伝票番号
             .txtH_Denp.Tag = KeyCtrl.発注伝番
 
-            mctrlKey(2) = .cboKUBUN
-            mctrlKey(3) = .chkItaku
-            mctrlKey(4) = .chkPrint
-            mctrlKey(5) = .txtTenpo
-            mctrlKey(6) = .txtSiire
-            mctrlKey(7) = .txtTanto
-            mctrlKey(8) = .txtBiko
-            mctrlKey(9) = .txtSDate
-            mctrlKey(10) = .txtDDate
-            mctrlKey(11) = .txtDenp
-            mctrlKey(12) = .txtH_Denp
+            mctrlKey(KeyCtrl.区分) = .cboKUBUN
+            mctrlKey(KeyCtrl.委託仕入) = .chkItaku
+            mctrlKey(KeyCtrl.伝票印刷) = .chkPrint
+            mctrlKey(KeyCtrl.店舗) = .txtTenpo
+            mctrlKey(KeyCtrl.仕入先) = .txtSiire
+            mctrlKey(KeyCtrl.担当者) = .txtTanto
+            mctrlKey(KeyCtrl.備考) = .txtBiko
+            mctrlKey(KeyCtrl.処理日付) = .txtSDate
+            mctrlKey(KeyCtrl.伝票日付) = .txtDDate
+            mctrlKey(KeyCtrl.伝票番号) = .txtDenp
+            mctrlKey(KeyCtrl.発注伝番) = .txtH_Denp
         End With
 
     End Sub
@@ -343,7 +343,7 @@ Partial Public Class frmSK0301
             .AlternateMRowColor = True
             ' Rows alternate between white and the colour with RGB 192,255,255.
             .MRowColorPattern = New System.Drawing.Color() {System.Drawing.Color.White, _
-                System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))}
+                System.Drawing.Color.FromArgb(192, 255, 255)}
 
 
             '定型集計機能を使用して伝票計算
@@ -373,11 +373,9 @@ Partial Public Class frmSK0301
         Dim tplMeisai As GrapeCity.Win.ElTabelle.Template = Me.mrsMEISAI.Template
         cbo = New GrapeCity.Win.ElTabelle.Editors.ComboBoxEditor
 
-        Dim strCD As String
         Dim DR As DataRow
         For Each DR In dtb.Rows
-            strCD = DR("CD").ToString.PadLeft(4) & " : "
-            cbo.Items.Add(strCD & DR("NM").ToString)
+            cbo.Items.Add(DR("CD").ToString.PadLeft(4) & " : " & DR("NM").ToString)
         Next
         tplMeisai.Cells(1, 0).Editor = cbo
         Me.mrsMEISAI.Template = tplMeisai
@@ -414,37 +412,37 @@ Partial Public Class frmSK0301
 
         Dim strDataW() As String
         strDataW = Split(mXml画面定義.Xml区分, ",")
-        sub各項目定義変換処理(strDataW, 2)
+        sub各項目定義変換処理(strDataW, 項目NO.区分)
 
         strDataW = Split(mXml画面定義.Xml委託仕入, ",")
-        sub各項目定義変換処理(strDataW, 3)
+        sub各項目定義変換処理(strDataW, 項目NO.委託仕入)
 
         strDataW = Split(mXml画面定義.Xml伝票印刷, ",")
-        sub各項目定義変換処理(strDataW, 4)
+        sub各項目定義変換処理(strDataW, 項目NO.伝票印刷)
 
         strDataW = Split(mXml画面定義.Xml店舗, ",")
-        sub各項目定義変換処理(strDataW, 5)
+        sub各項目定義変換処理(strDataW, 項目NO.店舗)
 
         strDataW = Split(mXml画面定義.Xml仕入先, ",")
-        sub各項目定義変換処理(strDataW, 6)
+        sub各項目定義変換処理(strDataW, 項目NO.仕入先)
 
         strDataW = Split(mXml画面定義.Xml担当者, ",")
-        sub各項目定義変換処理(strDataW, 7)
+        sub各項目定義変換処理(strDataW, 項目NO.担当者)
 
         strDataW = Split(mXml画面定義.Xml備考, ",")
-        sub各項目定義変換処理(strDataW, 8)
+        sub各項目定義変換処理(strDataW, 項目NO.備考)
 
         strDataW = Split(mXml画面定義.Xml処理日付, ",")
-        sub各項目定義変換処理(strDataW, 9)
+        sub各項目定義変換処理(strDataW, 項目NO.処理日付)
 
         strDataW = Split(mXml画面定義.Xml伝票日付, ",")
-        sub各項目定義変換処理(strDataW, 10)
+        sub各項目定義変換処理(strDataW, 項目NO.伝票日付)
 
         strDataW = Split(mXml画面定義.Xml伝票番号, ",")
-        sub各項目定義変換処理(strDataW, 11)
+        sub各項目定義変換処理(strDataW, 項目NO.伝票番号)
 
         strDataW = Split(mXml画面定義.Xml発注伝番, ",")
-        sub各項目定義変換処理(strDataW, 12)
+        sub各項目定義変換処理(strDataW, 項目NO.発注伝票番号)
 
     End Sub
 
@@ -454,31 +452,30 @@ Partial Public Class frmSK0301
     ''' strNewSet and strMemo1 are trimmed on both sides, while strMemo2 loses only trailing spaces.
     ''' </summary>
     Private Sub sub各項目定義変換処理(ByVal strData() As String, ByVal intI As Integer)
-        Dim i As Integer = intI
-        gudt項目Data(i).strName = strData(0)
-        gudt項目Data(i).intLevel = CInt(strData(1))
-        gudt項目Data(i).intInit = CInt(strData(2))
-        gudt項目Data(i).intIndex = CInt(strData(3))
-        gudt項目Data(i).intTabStop = CInt(strData(4))
-        gudt項目Data(i).intFocus = CInt(strData(5))
-        gudt項目Data(i).strNewSet = strData(6).Trim
-        gudt項目Data(i).strMemo1 = (strData(7).Trim).TrimEnd
-        gudt項目Data(i).strMemo2 = strData(8).TrimEnd
+        gudt項目Data(intI).strName = strData(0)
+        gudt項目Data(intI).intLevel = CInt(strData(1))
+        gudt項目Data(intI).intInit = CInt(strData(2))
+        gudt項目Data(intI).intIndex = CInt(strData(3))
+        gudt項目Data(intI).intTabStop = CInt(strData(4))
+        gudt項目Data(intI).intFocus = CInt(strData(5))
+        gudt項目Data(intI).strNewSet = strData(6).Trim
+        gudt項目Data(intI).strMemo1 = strData(7).Trim
+        gudt項目Data(intI).strMemo2 = strData(8).TrimEnd
     End Sub
 
     Private Sub sub画面項目セット処理()
         With Me
-            subSet画面項目属性(2, .lbl区分, .cboKUBUN)
-            subSet画面項目属性(3, Nothing, .chkItaku)
-            subSet画面項目属性(4, Nothing, .chkPrint)
-            subSet画面項目属性(5, .lblTenpoCD, .txtTenpo, .lblTenpoNM)
-            subSet画面項目属性(6, .lblSiireCD, .txtSiire, .lblSiireNM)
-            subSet画面項目属性(7, .lblTantoCD, .txtTanto, .lblTantoNM)
-            subSet画面項目属性(8, .lblBiko, .txtBiko)
-            subSet画面項目属性(9, .lblSDate, .txtSDate)
-            subSet画面項目属性(10, .lblDDate, .txtDDate)
-            subSet画面項目属性(11, .lblDenp, .txtDenp)
-            subSet画面項目属性(12, .lblH_Denp, .txtH_Denp)
+            subSet画面項目属性(項目NO.区分, .lbl区分, .cboKUBUN)
+            subSet画面項目属性(項目NO.委託仕入, Nothing, .chkItaku)
+            subSet画面項目属性(項目NO.伝票印刷, Nothing, .chkPrint)
+            subSet画面項目属性(項目NO.店舗, .lblTenpoCD, .txtTenpo, .lblTenpoNM)
+            subSet画面項目属性(項目NO.仕入先, .lblSiireCD, .txtSiire, .lblSiireNM)
+            subSet画面項目属性(項目NO.担当者, .lblTantoCD, .txtTanto, .lblTantoNM)
+            subSet画面項目属性(項目NO.備考, .lblBiko, .txtBiko)
+            subSet画面項目属性(項目NO.処理日付, .lblSDate, .txtSDate)
+            subSet画面項目属性(項目NO.伝票日付, .lblDDate, .txtDDate)
+            subSet画面項目属性(項目NO.伝票番号, .lblDenp, .txtDenp)
+            subSet画面項目属性(項目NO.発注伝票番号, .lblH_Denp, .txtH_Denp)
         End With
     End Sub
 
@@ -487,22 +484,22 @@ Partial Public Class frmSK0301
     ''' of 0 or less therefore removes the item from the screen. Item 6, the supplier, also shows
     ''' lblSOUGAKU.
     ''' </summary>
-    Private Sub subSet画面項目属性(ByVal intI As Integer, ByVal lbl項目名 As Label, ByVal NnsTxt As Control, _
+    Private Sub subSet画面項目属性(ByVal intI As Integer, ByVal lbl項目名 As Label, ByVal ctl項目 As Control, _
                              Optional ByVal lblコメント As Label = Nothing)
         If lbl項目名 IsNot Nothing Then lbl項目名.Visible = False
-        NnsTxt.Visible = False
+        ctl項目.Visible = False
         If lblコメント IsNot Nothing Then lblコメント.Visible = False
 
         With gudt項目Data(intI)
             If .intLevel > 0 Then
                 If lbl項目名 IsNot Nothing Then lbl項目名.Visible = True
-                NnsTxt.Visible = True
+                ctl項目.Visible = True
 
                 If lbl項目名 IsNot Nothing Then lbl項目名.Text = Trim(.strName)
-                NnsTxt.TabIndex = .intIndex
-                NnsTxt.TabStop = (.intTabStop <> 0)
+                ctl項目.TabIndex = .intIndex
+                ctl項目.TabStop = (.intTabStop <> 0)
                 If lblコメント IsNot Nothing Then lblコメント.Visible = True
-                If intI = 6 Then Me.lblSOUGAKU.Visible = True
+                If intI = 項目NO.仕入先 Then Me.lblSOUGAKU.Visible = True
 
             End If
         End With
@@ -510,8 +507,7 @@ Partial Public Class frmSK0301
 
 #Region "中央パネル関連の処理"
     Private Sub txtH_Denp_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtH_Denp.KeyDown
-        Dim strMsg As String = ""
-        Dim intRow As Integer = 0
+        Dim intS_DATE As Integer = 0
         If e.KeyCode <> Keys.Enter Then Exit Sub
 
         ' An empty order number or "0" skips the order lookup and moves on to the supplier.
@@ -521,7 +517,7 @@ Partial Public Class frmSK0301
         End If
 
         '該当発注があれば
-        If fncGet_1発注伝票(intRow) Then
+        If fncGet_1発注伝票(intS_DATE) Then
             '画面に表示する
             subDisp_1発注伝票()
         End If
@@ -534,7 +530,7 @@ Partial Public Class frmSK0301
 
         ' In new mode, Enter only checks the header and refuses an existing slip number. In other
         ' modes it loads the slip and clears the order number.
-        If genmMode = genmMode.新規 Then
+        If genmMode = 処理Mode.新規 Then
             '移送ヘッダーの確認
             If fncCheck_HeddaKeyValue() = False Then Exit Sub
 
@@ -577,7 +573,7 @@ Partial Public Class frmSK0301
         sub処理区分Fkey設定(genmMode)
         Select Case genmMode
 
-            Case genmMode.新規
+            Case 処理Mode.新規
                 '区分
 
                 With Me
@@ -602,10 +598,10 @@ Partial Public Class frmSK0301
                 If Me.mrsMEISAI.MaxMRows = 0 Then
                     Me.mrsMEISAI.MaxMRows = 1
                     Me.mrsMEISAI.RowHeaders(0, 0, 0).Caption = "*"
-                    Dim chfW As GrapeCity.Win.ElTabelle.Editors.ButtonEditor
-                    chfW = Me.mrsMEISAI(intRow, "HINBAN_INFO").Editor
-                    chfW.ForeColor = Color.Red
-                    Me.mrsMEISAI(Me.mrsMEISAI.MaxMRows - 1, "HINBAN_INFO").Editor = chfW
+                    Dim objEditor As GrapeCity.Win.ElTabelle.Editors.ButtonEditor
+                    objEditor = Me.mrsMEISAI(intRow, "HINBAN_INFO").Editor
+                    objEditor.ForeColor = Color.Red
+                    Me.mrsMEISAI(Me.mrsMEISAI.MaxMRows - 1, "HINBAN_INFO").Editor = objEditor
                     Me.mrsMEISAI.ActivePosition = New GrapeCity.Win.ElTabelle.MPosition(intRow, 0, 0)
                 Else
                     Me.mrsMEISAI.ActivePosition = New GrapeCity.Win.ElTabelle.MPosition(intRow, 7, 1)
@@ -614,9 +610,9 @@ Partial Public Class frmSK0301
                 Me.mrsMEISAI.KeyAction(MKeyAction.AllContents)
                 Me.mrsMEISAI.KeyAction(MKeyAction.Insert)
 
-            Case genmMode.変更
+            Case 処理Mode.変更
 
-            Case genmMode.削除
+            Case 処理Mode.削除
 
         End Select
 

@@ -22,19 +22,17 @@ Public Class frmSK0301_設定
 
         ' ラジオボタン、コンボボックス、テキストボックスを配列に登録
 
-        mrbn(2) = rbn1 : mcboUse(2) = cmbUse1 : mcboInit(2) = cmbInit1 : mtxtValue(2) = txtValue1
-        mrbn(3) = rbn2 : mcboUse(3) = cmbUse2 : mcboInit(3) = cmbInit2 : mtxtValue(3) = txtValue2
-        mrbn(4) = rbn3 : mcboUse(4) = cmbUse3 : mcboInit(4) = cmbInit3 : mtxtValue(4) = txtValue3
-        mrbn(5) = rbn4 : mcboUse(5) = cmbUse4 : mcboInit(5) = cmbInit4 : mtxtValue(5) = txtValue4
-        mrbn(6) = rbn5 : mcboUse(6) = cmbUse5 : mcboInit(6) = cmbInit5 : mtxtValue(6) = txtValue5
-        mrbn(7) = rbn6 : mcboUse(7) = cmbUse6 : mcboInit(7) = cmbInit6 : mtxtValue(7) = txtValue6
-        mrbn(8) = rbn7 : mcboUse(8) = cmbUse7 : mcboInit(8) = cmbInit7 : mtxtValue(8) = txtValue7
-        mrbn(9) = rbn8 : mcboUse(9) = cmbUse8 : mcboInit(9) = cmbInit8 : mtxtValue(9) = txtValue8
-        mrbn(10) = rbn9 : mcboUse(10) = cmbUse9 : mcboInit(10) = cmbInit9 : mtxtValue(10) = txtValue9
-        mrbn(11) = rbn10 : mcboUse(11) = cmbUse10 : mcboInit(11) = cmbInit10 : mtxtValue(11) = txtValue10
-        ' F実行 is used as slot 12 here. Changing that constant would also move this row and shorten
-        ' the loops that run 2 To F実行.
-        mrbn(F実行) = rbn11 : mcboUse(F実行) = cmbUse11 : mcboInit(F実行) = cmbInit11 : mtxtValue(F実行) = txtValue11
+        mrbn(項目NO.区分) = rbn1 : mcboUse(項目NO.区分) = cmbUse1 : mcboInit(項目NO.区分) = cmbInit1 : mtxtValue(項目NO.区分) = txtValue1
+        mrbn(項目NO.委託仕入) = rbn2 : mcboUse(項目NO.委託仕入) = cmbUse2 : mcboInit(項目NO.委託仕入) = cmbInit2 : mtxtValue(項目NO.委託仕入) = txtValue2
+        mrbn(項目NO.伝票印刷) = rbn3 : mcboUse(項目NO.伝票印刷) = cmbUse3 : mcboInit(項目NO.伝票印刷) = cmbInit3 : mtxtValue(項目NO.伝票印刷) = txtValue3
+        mrbn(項目NO.店舗) = rbn4 : mcboUse(項目NO.店舗) = cmbUse4 : mcboInit(項目NO.店舗) = cmbInit4 : mtxtValue(項目NO.店舗) = txtValue4
+        mrbn(項目NO.仕入先) = rbn5 : mcboUse(項目NO.仕入先) = cmbUse5 : mcboInit(項目NO.仕入先) = cmbInit5 : mtxtValue(項目NO.仕入先) = txtValue5
+        mrbn(項目NO.担当者) = rbn6 : mcboUse(項目NO.担当者) = cmbUse6 : mcboInit(項目NO.担当者) = cmbInit6 : mtxtValue(項目NO.担当者) = txtValue6
+        mrbn(項目NO.備考) = rbn7 : mcboUse(項目NO.備考) = cmbUse7 : mcboInit(項目NO.備考) = cmbInit7 : mtxtValue(項目NO.備考) = txtValue7
+        mrbn(項目NO.処理日付) = rbn8 : mcboUse(項目NO.処理日付) = cmbUse8 : mcboInit(項目NO.処理日付) = cmbInit8 : mtxtValue(項目NO.処理日付) = txtValue8
+        mrbn(項目NO.伝票日付) = rbn9 : mcboUse(項目NO.伝票日付) = cmbUse9 : mcboInit(項目NO.伝票日付) = cmbInit9 : mtxtValue(項目NO.伝票日付) = txtValue9
+        mrbn(項目NO.伝票番号) = rbn10 : mcboUse(項目NO.伝票番号) = cmbUse10 : mcboInit(項目NO.伝票番号) = cmbInit10 : mtxtValue(項目NO.伝票番号) = txtValue10
+        mrbn(項目NO.発注伝票番号) = rbn11 : mcboUse(項目NO.発注伝票番号) = cmbUse11 : mcboInit(項目NO.発注伝票番号) = cmbInit11 : mtxtValue(項目NO.発注伝票番号) = txtValue11
 
         ' フォームの設定
         With Me
@@ -47,16 +45,16 @@ Public Class frmSK0301_設定
         End With
 
         With Me
-            .lbl区分.Text = gudt項目Data(2).strName.Trim
-            .lbl委託.Text = gudt項目Data(3).strName.Trim
-            .lbl印刷.Text = gudt項目Data(4).strName.Trim
-            .lbl店舗.Text = gudt項目Data(5).strName.Trim
-            .lbl仕入先.Text = gudt項目Data(6).strName.Trim
-            .lbl担当者.Text = gudt項目Data(7).strName.Trim
-            .lbl処理日付.Text = gudt項目Data(9).strName.Trim
-            .lbl伝票日付.Text = gudt項目Data(10).strName.Trim
-            .lbl伝票番号.Text = gudt項目Data(11).strName.Trim
-            .lbl発注伝番.Text = gudt項目Data(12).strName.Trim
+            .lbl区分.Text = gudt項目Data(項目NO.区分).strName.Trim
+            .lbl委託.Text = gudt項目Data(項目NO.委託仕入).strName.Trim
+            .lbl印刷.Text = gudt項目Data(項目NO.伝票印刷).strName.Trim
+            .lbl店舗.Text = gudt項目Data(項目NO.店舗).strName.Trim
+            .lbl仕入先.Text = gudt項目Data(項目NO.仕入先).strName.Trim
+            .lbl担当者.Text = gudt項目Data(項目NO.担当者).strName.Trim
+            .lbl処理日付.Text = gudt項目Data(項目NO.処理日付).strName.Trim
+            .lbl伝票日付.Text = gudt項目Data(項目NO.伝票日付).strName.Trim
+            .lbl伝票番号.Text = gudt項目Data(項目NO.伝票番号).strName.Trim
+            .lbl発注伝番.Text = gudt項目Data(項目NO.発注伝票番号).strName.Trim
 
             ' 現在の設定を読み込む
             Call subLoad設定()
@@ -89,16 +87,16 @@ Public Class frmSK0301_設定
         CntHP.mcntHP_Disp()
 
         CntFP.mcntFPintF_FUNC(0) = True
-        CntFP.mcntFPintF_FUNC(1) = True
-        CntFP.mcntFPstrL_NAME(1) = "F1"
-        CntFP.mcntFPstrB_NAME(1) = "終了"
-        CntFP.mcntFPcolBColor(1) = System.Drawing.Color.LightCoral
-        CntFP.mcntFPcolFColor(1) = System.Drawing.Color.Black
-        CntFP.mcntFPintF_FUNC(3) = True
-        CntFP.mcntFPstrL_NAME(3) = "F3"
-        CntFP.mcntFPstrB_NAME(3) = "中止"
-        CntFP.mcntFPcolBColor(3) = System.Drawing.Color.LightPink
-        CntFP.mcntFPcolFColor(3) = System.Drawing.Color.Red
+        CntFP.mcntFPintF_FUNC(F終了) = True
+        CntFP.mcntFPstrL_NAME(F終了) = "F1"
+        CntFP.mcntFPstrB_NAME(F終了) = "終了"
+        CntFP.mcntFPcolBColor(F終了) = System.Drawing.Color.LightCoral
+        CntFP.mcntFPcolFColor(F終了) = System.Drawing.Color.Black
+        CntFP.mcntFPintF_FUNC(F中止) = True
+        CntFP.mcntFPstrL_NAME(F中止) = "F3"
+        CntFP.mcntFPstrB_NAME(F中止) = "中止"
+        CntFP.mcntFPcolBColor(F中止) = System.Drawing.Color.LightPink
+        CntFP.mcntFPcolFColor(F中止) = System.Drawing.Color.Red
         CntFP.mcntFPintF_FUNC(F実行) = True
         CntFP.mcntFPstrL_NAME(F実行) = "F12"
         CntFP.mcntFPstrB_NAME(F実行) = "実行"
@@ -123,7 +121,7 @@ Public Class frmSK0301_設定
 #Region "  フォームキー処理  "
 
     'キーボード
-    Private Sub FrmMT1205_設定_KeyDown(ByVal sender As Object, _
+    Private Sub frmSK0301_設定_KeyDown(ByVal sender As Object, _
 ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If (e.KeyCode >= Keys.F1) And (e.KeyCode <= Keys.F12) Then
             ' Keys.F1 is 112, so subtracting 111 maps F1 to 1 and F12 to 12. These are the numbers
@@ -133,7 +131,7 @@ ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
     End Sub
 
     'キーボードＵＰ
-    Private Sub frmSK0301_KeyUp(ByVal sender As Object, _
+    Private Sub frmSK0301_設定_KeyUp(ByVal sender As Object, _
 ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
     End Sub
 
@@ -191,12 +189,12 @@ ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
     ' =======================================================================================
     Private Sub subLoad設定()
         Dim i As Integer
-        For i = 2 To F実行
+        For i = 項目NO.区分 To 項目NO.発注伝票番号
             subSetComboBox(mcboUse(i), gudt項目Data(i).intLevel)
             subSetComboBox(mcboInit(i), gudt項目Data(i).intInit)
             Dim intValue As Integer = fncCheck_CInt(gudt項目Data(i).strNewSet.Trim)
             Select Case i
-                Case 2
+                Case 項目NO.区分
                     ' txtValue1 accepts only 0 to 4. A larger stored value is shown as 0.
                     If intValue > 4 Then
                         mtxtValue(i).Text = "0"
@@ -205,12 +203,12 @@ ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
                     End If
                 ' Shop and staff show the current ini values, not the stored default. Saving still
                 ' writes whatever this box holds into strNewSet.
-                Case 5
+                Case 項目NO.店舗
                     mtxtValue(i).Text = gintIni処理店舗.ToString
-                Case 7
+                Case 項目NO.担当者
                     mtxtValue(i).Text = glngIni担当者.ToString
                 ' Any nonzero stored value is shown as 1.
-                Case 3, 4
+                Case 項目NO.委託仕入, 項目NO.伝票印刷
                     If intValue = 0 Then
                         mtxtValue(i).Text = "0"
                     Else
@@ -243,7 +241,7 @@ ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
 
         ' Every row from 2 to 12 is overwritten, whether or not its controls are visible or
         ' enabled.
-        For i = 2 To F実行
+        For i = 項目NO.区分 To 項目NO.発注伝票番号
             With gudt項目Data(i)
                 ' Items are "する" at index 0 and "しない" at index 1, so Xor 1 stores 1 for する and 0
                 ' for しない. This is the inverse of subSetComboBox. subLoad設定 always selects an item
