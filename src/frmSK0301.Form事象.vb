@@ -101,7 +101,6 @@ Partial Public Class frmSK0301
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
         Dim dtb季節 As DataTable
-        Dim ii As Integer
         Dim dv As DataView
         Dim drv As DataRowView
 
@@ -353,7 +352,6 @@ Partial Public Class frmSK0301
 
     Private Sub CntFP_cntFkey_Down(ByVal e As Integer) Handles CntFP.cntFkey_Down
         Dim sf As FrmPassWard.frmPassW = Nothing
-        Dim lngRow As Integer
 
         Select Case e   '*** 14/01/19
 
@@ -426,14 +424,14 @@ Partial Public Class frmSK0301
             Case 11
 
 
-                Dim lngDenNO As Integer
+                Dim intS_DATE As Integer
 
 
                 ' In new mode, F11 loads a purchase order as the starting point. In change or
                 ' delete mode, it loads an existing purchase slip.
-                If fnc検索_FrmDENP_GET(genmMode, lngDenNO) Then
+                If fnc検索_FrmDENP_GET(genmMode, intS_DATE) Then
                     If genmMode = 処理Mode.新規 Then
-                        If fncGet_1発注伝票(lngDenNO) Then subDisp_1発注伝票()
+                        If fncGet_1発注伝票(intS_DATE) Then subDisp_1発注伝票()
                     Else
                         If gobjSITZ.FncSITZ_DATA_Get = True Then sub表示_1仕入伝票()
                     End If
@@ -472,14 +470,14 @@ Partial Public Class frmSK0301
 
             Case 17 '項目設定
 
-                Dim fMenu As New frmSK0301_設定
+                Dim frm設定 As New frmSK0301_設定
 
-                fMenu.ShowDialog()
+                frm設定.ShowDialog()
 
                 ' The order matters: save the layout, read it back, rebuild the item data, then
                 ' apply it to the screen. The final reset restores the enabled state and
                 ' background colours.
-                If fMenu.DialogResult = DialogResult.Yes Then
+                If frm設定.DialogResult = DialogResult.Yes Then
                     subSaveMyXML()
                     subXml_画面定義_Read()
                     subXml_to_項目Data()
@@ -490,7 +488,7 @@ Partial Public Class frmSK0301
 
                 End If
 
-                fMenu = Nothing
+                frm設定 = Nothing
 
                 CntFP.cntsubFP_Disp(1)
 
@@ -507,7 +505,6 @@ Partial Public Class frmSK0301
         Dim cXml As System.Xml.Serialization.XmlSerializer
         Dim strFileName As String
 
-        Dim ii As Integer
         strFileName = gstrAPL_PATH & C_FILE_MyXML
         '例外エラーは発生しない
         sw = New IO.StreamWriter(strFileName, False, System.Text.Encoding.Default)
@@ -583,7 +580,6 @@ Partial Public Class frmSK0301
     End Sub
 
     Private Sub sub処理区分Fkey設定(ByVal enmMode As 処理Mode)
-        Dim ii As Integer
 
         '処理区分によるFkey設定
         Select Case enmMode

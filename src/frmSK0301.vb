@@ -39,7 +39,7 @@ Partial Public Class frmSK0301
     ''' The path starts with a backslash, so it is joined to a folder path with no trailing
     ''' separator.
     ''' </summary>
-    Const C_FILE_MyXML As String = "\INI\SK0301_発注仕入入力.xml"       'メッセージ定義ファイル名
+    Const C_FILE_MyXML As String = "\INI\SK0301_発注仕入入力.xml"       '画面定義ファイル名
     Dim mblnChk_Cancel As Boolean                 '処理中断フラグ
 
     Dim mblnERR_On As Boolean                     'Trueの場合エラー処理中・・・

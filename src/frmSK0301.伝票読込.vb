@@ -121,8 +121,6 @@ Partial Public Class frmSK0301
     '=====================================================================================================
     Private Function fncCheck_発注Table(ByVal intMRow As Integer, ByVal strHINBAN As String) As Integer
 
-        Dim intRet As Integer
-
         fncCheck_発注Table = -1
 
 
@@ -204,8 +202,6 @@ Partial Public Class frmSK0301
         '---------------------------------------------------
 
         fncCheck_品番Table = 0       'defaultセット
-
-        Dim Index As Integer
 
         ' The line is marked NG first so that every path except a successful read leaves it marked
         ' NG.
@@ -309,7 +305,6 @@ Partial Public Class frmSK0301
 
         Dim blnRet As Boolean
         Dim i As Integer
-        Dim intMeisaiIndex As Integer
         Dim intDenp As Integer
         Dim intM As Integer
         Dim intSDATE As Integer
@@ -318,13 +313,8 @@ Partial Public Class frmSK0301
 
 
         '-----------------------------
-        Dim intINTENPO As Integer
         Dim intINGYO As Integer
-        Dim intTENPO As Integer
-        Dim intHDate As Integer
         Dim blnFind As Boolean
-        Dim intOutTenpo As Integer
-        Dim intSyuka As Integer
         '-----------------------------
         'initialize
         tmpMrs = New MrsSub
@@ -517,11 +507,8 @@ Partial Public Class frmSK0301
 
         Dim strErr As String
 
-        Dim Index As Integer
-        Dim intMax As Integer
         Dim blnRet As Boolean
         Dim objHacy As clsHACY.ClsHACY
-        Dim tmpKey2 As clsHACY.ClsHACY.Data_Key
 
         strErr = ""
         objHacy = New clsHACY.ClsHACY

@@ -16,13 +16,13 @@ Partial Public Class frmSK0301
         Dim intItem As Integer
         Dim ret As Boolean
         Dim strMsg As String
-        Dim intSouSu As Decimal
+        Dim decSouSu As Decimal
         Dim decKE As Decimal
         Dim obj As ButtonEditor
         Dim OldColor As Color
         Dim intSIZE_KUBN As Integer
 
-        Dim xtaSub As List(Of MrsSub)
+        Dim lstMrsSub As List(Of MrsSub)
 
         ' The ITEM text looks like "  12 : name", and Val reads its leading number, 12.
         intItem = Val(mrsMEISAI.Item(intMRow, "ITEM").Text)
@@ -71,11 +71,11 @@ Partial Public Class frmSK0301
         If frm発注明細.DialogResult = DialogResult.Yes Then
 
             '▼2008/06/04
-            xtaSub = glstMrsSub(gintIndex)
-            ' The breakdown total from the sub sheet becomes decSIKOSU, which the InKOSU check
+            lstMrsSub = glstMrsSub(gintIndex)
+            ' The total of the breakdown list becomes decSIKOSU, which the InKOSU check
             ' compares against the quantity.
-            Call subGetKOSU(xtaSub, decKE, intSouSu)
-            gudtMeisai(gintIndex).decSIKOSU = intSouSu
+            Call subGetKOSU(lstMrsSub, decKE, decSouSu)
+            gudtMeisai(gintIndex).decSIKOSU = decSouSu
             '▲2008/06/04
 
             mrsMEISAI.MRows(intMRow).BackColor = OldColor

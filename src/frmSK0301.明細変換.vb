@@ -18,7 +18,7 @@ Partial Public Class frmSK0301
 
         Dim intchkDelete As Integer
 
-        Dim strkaisyaMei As String
+        Dim strCOLONAME As String
         Dim intNAMEForLabelLen As Integer
 
         Dim intNowSIIRE As Integer
@@ -30,7 +30,7 @@ Partial Public Class frmSK0301
         '*******************************************************
         w = 0
         D = 0
-        strkaisyaMei = String.Empty
+        strCOLONAME = String.Empty
         intNAMEForLabelLen = 10
 
         '------- ADD 2011/03/04 全店舗表示追加対応 -------------------->>>>>
@@ -302,9 +302,9 @@ Partial Public Class frmSK0301
 
                     .mudtM(w).strSIZENAME = fncGetSIZE_NM(0, .mudtM(w).intSIZENO, .mudtM(w).intBUMON)
 
-                    strkaisyaMei = fncGetNM_MyTable(gdtbCOLOR, .mudtM(w).intCOLONO)
+                    strCOLONAME = fncGetNM_MyTable(gdtbCOLOR, .mudtM(w).intCOLONO)
                     ' Colour names are cut to intNAMEForLabelLen, 10 bytes.
-                    .mudtM(w).strCOLONAME = fncTrimByteSize(strkaisyaMei, intNAMEForLabelLen)
+                    .mudtM(w).strCOLONAME = fncTrimByteSize(strCOLONAME, intNAMEForLabelLen)
 
                     .mudtM(w).strHINKUBNNM = fncGet品番区分名称(.mudtM(w).intHINKUBN1, .mudtM(w).intHINKUBN2)
                     .mudtM(w).strKISETUNM = fncGetNM_MyTable(gdtb季節, .mudtM(w).intKISETU)
@@ -378,19 +378,17 @@ Partial Public Class frmSK0301
     Private Sub subMake分配(ByRef intLastMD As Integer, _
                             ByVal udtMrsSub As modSK0301.MrsSub, _
                             ByVal udtMeisai As clsHACY.ClsHACY.Data_M)
-        Dim intOutTenpo() As String
-        Dim intTenpoNM() As String
-        Dim intInSIIRE() As String
+        Dim strOutTenpo() As String
+        Dim strInSIIRE() As String
         Dim D As Integer
         Dim X As Integer
 
-        intOutTenpo = udtMrsSub.strTenpoCD.Split("/"c)
-        intTenpoNM = udtMrsSub.strTenpoNM.Split("/"c)
-        intInSIIRE = udtMrsSub.strTenpoInSIIRE.Split("/"c)
+        strOutTenpo = udtMrsSub.strTenpoCD.Split("/"c)
+        strInSIIRE = udtMrsSub.strTenpoInSIIRE.Split("/"c)
 
         '出荷分配用データ取得
         '行数 = 出荷分配数
-        X = intOutTenpo.Length - 1
+        X = strOutTenpo.Length - 1
 
         ' intLastMD is the last used slot, so growing by X leaves room for exactly the X new
         ' entries. The caller's D comes back advanced by X.
@@ -404,8 +402,8 @@ Partial Public Class frmSK0301
                 .mudtMD(intLastMD).intSizeno = udtMeisai.intSIZENO
                 .mudtMD(intLastMD).lngJAN = udtMeisai.lngJAN
 
-                .mudtMD(intLastMD).intOutTenpo = CInt(intOutTenpo(D))
-                .mudtMD(intLastMD).intKosu = CInt(intInSIIRE(D))
+                .mudtMD(intLastMD).intOutTenpo = CInt(strOutTenpo(D))
+                .mudtMD(intLastMD).intKosu = CInt(strInSIIRE(D))
 
             End With
         Next
@@ -424,8 +422,7 @@ Partial Public Class frmSK0301
     Private Function fncToMeisaiFromObjHacy(objHACY As clsHACY.ClsHACY, ByVal intReadMax As Integer) As Integer
         ' Consecutive order detail rows with the same intMGYO become one grid row w. Each detail
         ' row becomes one colour/size entry in glstMrsSub(w). Returns the number of grid rows.
-        Dim DTB As Boolean
-        Dim w As Integer, D As Integer, I As Integer, intLastMGyo As Integer
+        Dim w As Integer, D As Integer, intTAG_Flag As Integer, intLastMGyo As Integer
         Dim udtDistriTenpo As DistriTenpo
         Dim udtTemp As MrsSub
         udtTemp = New MrsSub
@@ -499,7 +496,7 @@ Partial Public Class frmSK0301
                 glstMrsSub(w) = New List(Of MrsSub)
             End If
 
-            I = 0
+            intTAG_Flag = 0
             ' Reset so rows that skip the tag check get tag count and date 0 instead of the
             ' previous row's.
             gobjTag.mdecKOSU = 0
@@ -521,9 +518,8 @@ Partial Public Class frmSK0301
                 End With
 
                 'ADD 2013.01.28 検品しても数量が変わっていなかったらｸﾘｱする
-                DTB = gobjTag.FncTAG_KOSU_Check
-                If DTB = True Then
-                    I = 1
+                If gobjTag.FncTAG_KOSU_Check = True Then
+                    intTAG_Flag = 1
                     gudtMeisai(w).intLABELNO = gobjTag.mintLABELNO
                 End If
 
@@ -555,7 +551,7 @@ Partial Public Class frmSK0301
                 udtTemp.intSIENDDATE = .intSIENDDATE
 
                 udtTemp.decTAG = gobjTag.mdecKOSU
-                udtTemp.intTAG_Flag = I
+                udtTemp.intTAG_Flag = intTAG_Flag
                 udtTemp.intHDATE = gobjTag.mintHDATE
 
                 udtDistriTenpo = fncGet分配店舗(.intGYO)

@@ -87,7 +87,6 @@ Partial Public Class frmSK0301
 
     Private Sub subDisp_MrsGrid(ByVal intMaxMeisai As Integer, ByVal intInMRow As Integer)
         Dim intMRow As Integer
-        Dim strFormat As String = ""
         Dim intLine As Integer
         Dim decCHK_DKIN As Decimal
         Dim decCHK_UKIN As Decimal
@@ -263,11 +262,11 @@ Partial Public Class frmSK0301
         Dim l_dec計売上額 As Decimal
         Dim l_dec仕計売上額 As Decimal
         Dim l_dec外計売上額 As Decimal
-        Dim l_dec仕単価 As Decimal
+        Dim l_dec仕原価額 As Decimal
         Dim l_intLine As Integer
         Dim l_dec発注金額 As Decimal
         Dim l_dec外計発注金額 As Decimal
-        Dim l_dec非課税金額 As Decimal
+        Dim l_dec原価税額 As Decimal
         Dim l_dec税金額 As Decimal
         Dim l_dec仕発注額 As Decimal
         Dim l_dec解析用金額 As Decimal
@@ -280,7 +279,7 @@ Partial Public Class frmSK0301
         '総発注額計算用
         l_dec発注金額 = 0
         l_dec外計発注金額 = 0
-        l_dec非課税金額 = 0
+        l_dec原価税額 = 0
 
         l_dec仕発注額 = 0
 
@@ -323,9 +322,9 @@ Partial Public Class frmSK0301
                     l_dec仕KKEI = l_dec仕KKEI + .intPRES * .decSIKOSU
 
                     '原価
-                    l_dec仕単価 = .intGENKA * .decSIKOSU
+                    l_dec仕原価額 = .intGENKA * .decSIKOSU
 
-                    l_dec仕発注額 = l_dec仕発注額 + l_dec仕単価
+                    l_dec仕発注額 = l_dec仕発注額 + l_dec仕原価額
 
                     ' Category 0 costs are treated as tax-excluded and grossed up, category 1
                     ' costs as tax-included and netted down, and category 2 costs are used
@@ -337,29 +336,29 @@ Partial Public Class frmSK0301
 
                             gudtGoukei.decSZEI_TAISYO_D = gudtGoukei.decSZEI_TAISYO_D + l_dec計定価額
                             gudtGoukei.decSZEI_TAISYO_U = gudtGoukei.decSZEI_TAISYO_U + l_dec仕計売上額_税込
-                            gudtGoukei.decSZEI_TAISYO_K = gudtGoukei.decSZEI_TAISYO_K + l_dec仕単価
+                            gudtGoukei.decSZEI_TAISYO_K = gudtGoukei.decSZEI_TAISYO_K + l_dec仕原価額
 
-                            l_dec発注金額 = l_dec発注金額 + l_dec仕単価
+                            l_dec発注金額 = l_dec発注金額 + l_dec仕原価額
 
-                            l_dec外計発注金額 = l_dec外計発注金額 + modMyTool.fncGet税込額(l_dec仕単価, gint端数処理, .intBUMON)
+                            l_dec外計発注金額 = l_dec外計発注金額 + modMyTool.fncGet税込額(l_dec仕原価額, gint端数処理, .intBUMON)
 
                         Case 1
 
                             gudtGoukei.decUZEI_TAISYO_D = gudtGoukei.decUZEI_TAISYO_D + l_dec計定価額
                             gudtGoukei.decUZEI_TAISYO_U = gudtGoukei.decUZEI_TAISYO_U + l_dec仕計売上額_税込
 
-                            l_dec発注金額 = l_dec発注金額 + fncGet税抜額(l_dec仕単価, gint端数処理, .intBUMON)
+                            l_dec発注金額 = l_dec発注金額 + fncGet税抜額(l_dec仕原価額, gint端数処理, .intBUMON)
 
-                            l_dec外計発注金額 = l_dec外計発注金額 + l_dec仕単価
+                            l_dec外計発注金額 = l_dec外計発注金額 + l_dec仕原価額
 
                         Case 2
 
                             gudtGoukei.decHZEI_TAISYO_D = gudtGoukei.decHZEI_TAISYO_D + l_dec計定価額
                             gudtGoukei.decHZEI_TAISYO_U = gudtGoukei.decHZEI_TAISYO_U + l_dec仕計売上額_税込
 
-                            l_dec発注金額 = l_dec発注金額 + l_dec仕単価
+                            l_dec発注金額 = l_dec発注金額 + l_dec仕原価額
 
-                            l_dec外計発注金額 = l_dec外計発注金額 + l_dec仕単価
+                            l_dec外計発注金額 = l_dec外計発注金額 + l_dec仕原価額
 
                         Case Else
 
@@ -380,12 +379,12 @@ Partial Public Class frmSK0301
         l_dec税金額 = l_dec解析用金額 - gudtGoukei.decSZEI_TAISYO_D
 
         l_dec解析用金額 = modMyTool.fncGet税込額(gudtGoukei.decSZEI_TAISYO_K, gintTAXCOMP, 0)
-        l_dec非課税金額 = l_dec解析用金額 - gudtGoukei.decSZEI_TAISYO_K
+        l_dec原価税額 = l_dec解析用金額 - gudtGoukei.decSZEI_TAISYO_K
 
         ' Any tax mode other than 1 zeroes both the tax and the amount in decTAXKKIN.
         If gintTAXKUBN <> 1 Then
             l_dec税金額 = 0
-            l_dec非課税金額 = 0
+            l_dec原価税額 = 0
         End If
 
         If blnDsp Then
@@ -439,7 +438,7 @@ Partial Public Class frmSK0301
         '修正 平成15年5月26日 社内資料No.015
         '修正後
 
-        gudtGoukei.decTAXKKIN = l_dec非課税金額
+        gudtGoukei.decTAXKKIN = l_dec原価税額
 
         '修正後
 
@@ -565,12 +564,8 @@ Partial Public Class frmSK0301
     ''' </summary>
     Private Function fncMake仕入Data(ByVal enmMode As 処理Mode) As Integer
 
-        Dim i As Integer
-        Dim intTran別処理 As Integer
         Dim intKUBN As Integer
 
-        i = 0
-        intTran別処理 = 0
         intKUBN = 1
 
 
