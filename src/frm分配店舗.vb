@@ -42,9 +42,9 @@ Public Class frm分配店舗
 
         With mrsTenpo
             '背景色を設定
-            Dim int行色() As Drawing.Color = {Color.White, Color.FromArgb(CType(192, Byte), CType(255, Byte), CType(255, Byte))}
+            Dim col行色() As Drawing.Color = {Color.White, Color.FromArgb(192, 255, 255)}
             .AlternateMRowColor = True
-            .MRowColorPattern = int行色
+            .MRowColorPattern = col行色
 
             'F4（月タブ移動）を無効にする
             .Shortcuts.Add(Keys.F4, New Integer() {-1})
@@ -251,7 +251,6 @@ Public Class frm分配店舗
 
         Dim int仕入数 As Integer = 0
         Dim intKOSU As Integer = fncCheck_CInt(lblKOSU.Text)    '仕入数量
-        Dim intTemp As Integer
         Dim i As Integer
 
         For i = 0 To mrsTenpo.MaxMRows - 1
@@ -262,8 +261,7 @@ Public Class frm分配店舗
 
         ' The remainder can go negative, for example 10 - 12 = -2, and is shown as such. Saving is
         ' not blocked here.
-        intTemp = intKOSU - int仕入数
-        lbl残数.Text = Format((intTemp), "###,##0")    '残数
+        lbl残数.Text = Format(intKOSU - int仕入数, "###,##0")    '残数
     End Sub
 
     '============================================================================
@@ -294,8 +292,7 @@ Public Class frm分配店舗
         Dim arrstrNM() As String = mstrNM.Split("/"c)
         Dim arrstrKOSU() As String = mstrKOSU.Split("/"c)
         Dim arrstrInSIIRE() As String = mstrInSIIRE.Split("/"c)
-        Dim strZAIKO As String = ""
-        Dim arrstrRCVKOSU() As String = mstrZaiko.Split("/"c)
+        Dim arrstrZAIKO() As String = mstrZaiko.Split("/"c)
 
         ' Each string ends with "/", so Split yields one extra empty field, which is dropped here:
         ' "001/002/" gives 3 fields and 2 rows. An empty mstrCD gives no rows. The other strings
@@ -310,9 +307,8 @@ Public Class frm分配店舗
                 '在庫数取得
                 decZAIKO = fncGetZaiko(arrstrCD(int行))
                 mrsTenpo.Item(int行, "ZAIKO").Text = decZAIKO.ToString
-                strZAIKO = strZAIKO & decZAIKO.ToString & "/"
             Else
-                mrsTenpo.Item(int行, "ZAIKO").Text = arrstrRCVKOSU(int行)
+                mrsTenpo.Item(int行, "ZAIKO").Text = arrstrZAIKO(int行)
             End If
 
 
@@ -336,7 +332,7 @@ Public Class frm分配店舗
     '============================================================================
     Private Function fncSet_TenpoInfo(ByVal int仕入個数 As Integer) As Boolean
         Dim i As Integer
-        Dim int行 As Integer
+        Dim int分配計 As Integer
         Dim strWork As String
         Dim strInSIIRE As String = ""
 
@@ -358,14 +354,14 @@ Public Class frm分配店舗
                 strWork = .Item(i, "InSIIRE").Text
                 strInSIIRE = strInSIIRE & strWork & "/"
 
-                int行 += fncCheck_CInt(strWork)
+                int分配計 += fncCheck_CInt(strWork)
 
             Next
         End With
 
         ' A total equal to the purchase quantity passes; only an excess fails. With a quantity of
         ' 10, 4+6 passes and 4+7 fails.
-        If int仕入個数 < int行 Then
+        If int仕入個数 < int分配計 Then
             Return False
         End If
 

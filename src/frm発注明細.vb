@@ -45,7 +45,7 @@ Public Class frm発注明細
 
     End Sub
 
-    Private Sub mFrm発注明細_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub frm発注明細_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         'グリッドクリア
         If 0 < Me.mrsSubMEISAI.MaxMRows Then
             Me.mrsSubMEISAI.Clear()
@@ -274,11 +274,9 @@ Public Class frm発注明細
     Private Sub subSet_DefaultTenpo(ByVal intMRow As Integer)
         Dim i As Integer
         Dim strTenpoCD() As String
-        Dim STR_KOSU As String = ""
         Dim strTenpoInSIIRE As String = ""
 
-        STR_KOSU = Me.mrsSubMEISAI(intMRow, "TenpoCD").Text
-        strTenpoCD = STR_KOSU.Split("/"c)
+        strTenpoCD = Me.mrsSubMEISAI(intMRow, "TenpoCD").Text.Split("/"c)
 
         ' Writes one "0/" per store code, so the new row has the same number of slots as the row
         ' above. "A/B/" gives "0/0/". An empty code list gives an empty string, and the caller
@@ -297,7 +295,7 @@ Public Class frm発注明細
 
         Dim i As Integer = 0
         Dim needSet As Integer = 0
-        Dim strTenpoCD() As String
+        Dim strInSIIRE() As String
         Dim STR_TenpoInSIIRE As String = ""
 
         ' Stops at MaxMRows - 2 because the last grid row is always the blank entry row marked
@@ -307,14 +305,14 @@ Public Class frm発注明細
             If CInt(Me.mrsSubMEISAI(i, "chkDelete").Value) = 0 Then
 
                 STR_TenpoInSIIRE = Me.mrsSubMEISAI(i, "TenpoInSIIRE").Text
-                strTenpoCD = STR_TenpoInSIIRE.Split("/"c)
+                strInSIIRE = STR_TenpoInSIIRE.Split("/"c)
                 needSet = 0
 
                 ' The split lists end with a slash, so Split leaves an empty last element and
                 ' Length - 2 is the last real entry. For example, "3/2/" gives {"3","2",""} and
                 ' sums to 5; if InSIIRE is 4, this row's index is returned.
-                For j As Integer = 0 To strTenpoCD.Length - 2
-                    needSet = needSet + modMyTool.fncCheck_CInt(strTenpoCD(j))
+                For j As Integer = 0 To strInSIIRE.Length - 2
+                    needSet = needSet + modMyTool.fncCheck_CInt(strInSIIRE(j))
 
                 Next
                 '分配総数の確認
@@ -549,10 +547,6 @@ Public Class frm発注明細
     End Sub
 
     Private Sub mrsSubMEISAI_LeaveCell(ByVal sender As Object, ByVal e As MLeaveCellEventArgs) Handles mrsSubMEISAI.LeaveCell
-        Dim intMR As Integer
-
-        intMR = Me.mrsSubMEISAI.ActiveMRowIndex
-
         Dim bln矢印key As Boolean = False
 
         If e.MoveStatus <> MoveStatus.PreviousMRowLastCell AndAlso _
@@ -677,7 +671,7 @@ Public Class frm発注明細
     End Sub
     Private Sub subDisp_MrsSubGrid(ByVal lstMrsSub As List(Of MrsSub))
         Dim i As Integer
-        Dim STR_KOSU As String
+        Dim strNM As String
 
         ' One extra row beyond the list is the blank entry row. Every loop that stops at MaxMRows
         ' - 2 depends on it.
@@ -686,14 +680,14 @@ Public Class frm発注明細
         For i = 0 To lstMrsSub.Count - 1
             With lstMrsSub(i)
 
-                STR_KOSU = fncGetNM_MyTable(gdtbSIZE, .intSIZENO)
-                Me.mrsSubMEISAI(i, "SIZE_A").Text = .intSIZENO.ToString.PadLeft(4) & " : " & STR_KOSU
+                strNM = fncGetNM_MyTable(gdtbSIZE, .intSIZENO)
+                Me.mrsSubMEISAI(i, "SIZE_A").Text = .intSIZENO.ToString.PadLeft(4) & " : " & strNM
                 ' Size and colour of loaded rows cannot be activated. Only the entry row takes new
                 ' values.
                 Me.mrsSubMEISAI(i, "SIZE_A").CanActivate = False
 
-                STR_KOSU = fncGetNM_MyTable(gdtbCOLOR, .intCOLONO)
-                Me.mrsSubMEISAI(i, "COLOR").Value = .intCOLONO.ToString.PadLeft(4) & " : " & STR_KOSU
+                strNM = fncGetNM_MyTable(gdtbCOLOR, .intCOLONO)
+                Me.mrsSubMEISAI(i, "COLOR").Value = .intCOLONO.ToString.PadLeft(4) & " : " & strNM
                 Me.mrsSubMEISAI(i, "COLOR").CanActivate = False
 
                 Me.mrsSubMEISAI(i, "KOSU").Value = .decKOSU
@@ -789,8 +783,6 @@ Public Class frm発注明細
     End Sub
 
     Private Sub subSet_対象店舗(ByVal lst対象店舗 As List(Of DistriTenpo))
-
-        Dim strCD As String = ""
 
         ' Runs to MaxMRows - 1, so the blank entry row also receives the chosen stores. Rows added
         ' later inherit them through subSet_DefaultTenpo.

@@ -47,7 +47,7 @@ Public Class frm発注選択
         Dim objCol(6) As Object
         Dim intROW As Integer
         Dim curNET As Decimal
-        Dim intKOSU As Decimal
+        Dim decKOSU As Decimal
 
         With dgv発注伝票
             .Rows.Clear()
@@ -68,8 +68,8 @@ Public Class frm発注選択
                 objCol(2) = .Item(intROW).intBUMON.ToString.PadLeft(4) & " : " & fncGetNM_MyTable(gdtbBUMON, .Item(intROW).intBUMON)
                 objCol(3) = fncGet品番区分名称(.Item(intROW).intHINKUBN1, .Item(intROW).intHINKUBN2)
 
-                subGetKOSU(glstMrsSub2(intROW), intKOSU, curNET)
-                objCol(4) = intKOSU
+                subGetKOSU(glstMrsSub2(intROW), decKOSU, curNET)
+                objCol(4) = decKOSU
                 ' The purchased quantity column is always shown as 0 here.
                 objCol(5) = 0
                 objCol(6) = fncGetNM_MyTable(gdtbTANTO, .Item(intROW).lngTANTO)
