@@ -323,7 +323,6 @@ Partial Public Class frmSK0301
     ' ヘディング部項目 Focus
     '========================================================================================
     Private Sub HeddaControl_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBiko.GotFocus, txtSDate.GotFocus, txtDenp.GotFocus, txtTenpo.GotFocus, txtTanto.GotFocus, txtSiire.GotFocus, chkItaku.GotFocus, chkPrint.GotFocus, cboKUBUN.GotFocus, txtDDate.GotFocus, txtH_Denp.GotFocus
-
         ' This one-shot flag keeps the current guide message for a single focus change instead of
         ' replacing it.
         If gblnFlgGuidMsg残す Then

@@ -2,8 +2,8 @@ Imports SK0301
 Imports GrapeCity.Win.ElTabelle.Editors
 
 ''' <summary>
-''' The rules, branches and refusals the screen's tasks rest on, each through frmSK0301 and its dialogs on a
-''' throw-away database.
+''' The rules, branches and refusals the screen's tasks rest on, each through frmSK0301 and its
+''' dialogs on a throw-away database.
 ''' </summary>
 Public Class RuleTests
 

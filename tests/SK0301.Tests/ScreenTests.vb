@@ -2,8 +2,8 @@ Imports SK0301
 Imports ShareLibrary.CommonLibrary
 
 ''' <summary>
-''' One test for each task of the main screen, each through frmSK0301 as the program shows it on a throw-away database; the
-''' dialogs are answered from code.
+''' One test for each task of the main screen, each through frmSK0301 as the program shows it on
+''' a throw-away database; the dialogs are answered from code.
 ''' </summary>
 Public Class ScreenTests
 
